@@ -1,0 +1,5 @@
+Partial Public Class QConMain
+    Inherits System.Windows.Forms.Form
+
+
+End Class

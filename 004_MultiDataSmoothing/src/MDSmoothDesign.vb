@@ -1,0 +1,4 @@
+Partial Class MDSmooth
+    Inherits System.Windows.Forms.Form
+
+End Class
