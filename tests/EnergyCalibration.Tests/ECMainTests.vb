@@ -1,0 +1,40 @@
+Imports EnergyCalibration
+
+Public Class ECMainTests
+    Private Shared Function WriteEx3(dir As String, name As String) As String
+        Dim file = Path.Combine(dir, name)
+        IO.File.WriteAllText(file, "[EX_DATA]" & vbCrLf & "*EX_ATOM=Cu" & vbCrLf & "[EX_BEGIN]" & vbCrLf &
+            "8970.50000000   0.25000000" & vbCrLf & "8971.00000000   0.50000000" & vbCrLf & vbCrLf & "[EX_END]" & vbCrLf)
+        Return file
+    End Function
+
+    ' The form as the program shows it, with the files a dialog would have picked.
+    Private Shared Function Calibrate(files As String(), shift As String, Optional overwrite As Boolean = False, Optional saveFolder As String = Nothing) As ECMain
+        Dim f As New ECMain()
+        f.Show()
+        Dim names = CType(GetField(f, "ReadFileName"), String())
+        files.CopyTo(names, 0)
+        SetField(f, "NumFiles", files.Length)
+        f.TbShiftEnergy.Text = shift
+        f.CBoverwrite.Checked = overwrite
+        If saveFolder IsNot Nothing Then
+            f.CBSaveSameFolder.Checked = False
+            SetField(f, "SaveFilePath", saveFolder)
+        End If
+        f.ButEnergyCalibration.PerformClick()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ShiftMovesEveryEnergyAndKeepsMt()
+        Dim dir = NewFolder()
+        Dim f = Calibrate({WriteEx3(dir, "s1.ex3")}, "2.5")
+        Dim lines = IO.File.ReadAllLines(Path.Combine(dir, "s1_c.ex3"))
+        Assert.Equal({"[EX_DATA]", "*EX_ATOM=Cu", "[EX_BEGIN]"}, lines.Take(3))
+        Assert.Equal({8973.0, 0.25}, Numbers(lines(3)))
+        Assert.Equal({8973.5, 0.5}, Numbers(lines(4)))
+        Assert.Equal({"", "[EX_END]"}, lines.Skip(5))
+        Assert.Equal(Path.Combine(dir, "s1_c.ex3"), f.TbSaveFileNames.Text.Trim())
+        f.Close()
+    End Sub
+End Class
