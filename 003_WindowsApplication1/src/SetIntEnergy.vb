@@ -402,7 +402,7 @@ Public Class SetIntEnergy
         Me.Close()
     End Sub
 
-    Private Sub ButSaveIntE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSaveIntE.Click
+    Private Sub ButSaveIntE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSaveIntE.Click, IntEnergyFileSaveToolStripBut.Click
         ' Falls back to BL_User_Path when no path was kept or the kept folder no longer exists.
         If Cur_Path_Param = "" Then
             Cur_Path_Param = BL_User_Path

@@ -224,13 +224,13 @@ Partial Public Class MulEIntp
                         ' With the all-files filter, processed outputs (.ex3, .rex, .intp, .qc,
                         ' .sm, .mt) are skipped without notice. ".qd" files get flag 0 and every
                         ' other name gets flag 1, which picks the save-name rule.
-                        If Right(Trim(file), 4) = ".ex3" Then
-                        ElseIf Right(Trim(file), 4) = ".rex" Then
-                        ElseIf Right(Trim(file), 5) = ".intp" Then
-                        ElseIf Right(Trim(file), 3) = ".qc" Then
-                        ElseIf Right(Trim(file), 3) = ".sm" Then
-                        ElseIf Right(Trim(file), 3) = ".mt" Then
-                        ElseIf Right(Trim(file), 3) = ".qd" Then
+                        If Strings.Right(Trim(file), 4) = ".ex3" Then
+                        ElseIf Strings.Right(Trim(file), 4) = ".rex" Then
+                        ElseIf Strings.Right(Trim(file), 5) = ".intp" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".qc" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".sm" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".mt" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".qd" Then
                             ReadFileName(Index) = Trim(file)
                             Flg_qdFile(Index) = 0
                             Index = Index + 1
@@ -281,7 +281,7 @@ Partial Public Class MulEIntp
                     Array.Clear(SaveFileName, 0, 1000)
                     Index = 0
                     For Each file In fld.FileNames
-                        If Right(file, 4) = ".ex3" Then
+                        If Strings.Right(file, 4) = ".ex3" Then
                             ReadFileName(Index) = file
                             Index = Index + 1
                         End If
@@ -322,7 +322,7 @@ Partial Public Class MulEIntp
                     Array.Clear(SaveFileName, 0, 1000)
                     Index = 0
                     For Each file In fld.FileNames
-                        If Right(file, 3) = ".mt" Then
+                        If Strings.Right(file, 3) = ".mt" Then
                             ReadFileName(Index) = file
                             Index = Index + 1
                         End If
@@ -384,13 +384,13 @@ Partial Public Class MulEIntp
                 If fld.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Index = NumFiles
                     For Each file In fld.FileNames
-                        If Right(Trim(file), 4) = ".ex3" Then
-                        ElseIf Right(Trim(file), 4) = ".rex" Then
-                        ElseIf Right(Trim(file), 5) = ".intp" Then
-                        ElseIf Right(Trim(file), 3) = ".qc" Then
-                        ElseIf Right(Trim(file), 3) = ".sm" Then
-                        ElseIf Right(Trim(file), 3) = ".mt" Then
-                        ElseIf Right(Trim(file), 3) = ".qd" Then
+                        If Strings.Right(Trim(file), 4) = ".ex3" Then
+                        ElseIf Strings.Right(Trim(file), 4) = ".rex" Then
+                        ElseIf Strings.Right(Trim(file), 5) = ".intp" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".qc" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".sm" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".mt" Then
+                        ElseIf Strings.Right(Trim(file), 3) = ".qd" Then
                             ReadFileName(Index) = Trim(file)
                             Flg_qdFile(Index) = 0
                             Index = Index + 1
@@ -435,7 +435,7 @@ Partial Public Class MulEIntp
                 If fld.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Index = NumFiles
                     For Each file In fld.FileNames
-                        If Right(file, 4) = ".ex3" Then
+                        If Strings.Right(file, 4) = ".ex3" Then
                             ReadFileName(Index) = file
                             Index = Index + 1
                         End If
@@ -474,7 +474,7 @@ Partial Public Class MulEIntp
                 If fld.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Index = NumFiles
                     For Each file In fld.FileNames
-                        If Right(file, 3) = ".mt" Then
+                        If Strings.Right(file, 3) = ".mt" Then
                             ReadFileName(Index) = file
                             Index = Index + 1
                         End If
@@ -536,11 +536,11 @@ Partial Public Class MulEIntp
         Flg_IntFileRead = 1
         Flg_ReadIntEnergy = 1
         'Read File
-        If Right(Trim(ReadIntFileName), 3) = ".mt" Then
+        If Strings.Right(Trim(ReadIntFileName), 3) = ".mt" Then
             ReadEnergyIntMtFile(ReadIntFileName)
-        ElseIf Right(Trim(ReadIntFileName), 4) = ".ex3" Then
+        ElseIf Strings.Right(Trim(ReadIntFileName), 4) = ".ex3" Then
             ReadEnergyIntFile(ReadIntFileName)
-        ElseIf Right(Trim(ReadIntFileName), 5) = ".intp" Then
+        ElseIf Strings.Right(Trim(ReadIntFileName), 5) = ".intp" Then
             ReadEnergyIntFile(ReadIntFileName)
         Else
             MessageBox.Show("Read File Error", "Error",
@@ -663,7 +663,6 @@ Partial Public Class MulEIntp
     'read Energy for Interpolation (mt)
     Private Sub ReadEnergyIntMtFile(ByVal FName As String)
         ' Loads the grid from an mt file: every non-blank line, first value only, with no markers.
-        ' The grid is rejected when it does not overlap the spectrum currently held in Energy.
         Dim I As String
         Dim FunitInp As Integer
         Dim Index As Integer
@@ -712,23 +711,6 @@ Partial Public Class MulEIntp
             FileClose()
             Exit Sub
         End Try
-        'Out of Range Check
-        If IntEnergy(0) >= MaxEnergy() Then
-            MessageBox.Show("Input Energy step is out of Range", "",
-                            Windows.Forms.MessageBoxButtons.OK,
-                            Windows.Forms.MessageBoxIcon.Exclamation)
-            fs.Close()
-            FileClose()
-            Exit Sub
-        End If
-        If IntEnergy(Index - 1) <= MinEnergy() Then
-            MessageBox.Show("Input Energy step is out of Range", "",
-                            Windows.Forms.MessageBoxButtons.OK,
-                            Windows.Forms.MessageBoxIcon.Exclamation)
-            fs.Close()
-            FileClose()
-            Exit Sub
-        End If
         fs.Close()
         FileClose()
         IntDataPoints = Index
@@ -1553,12 +1535,12 @@ Partial Public Class MulEIntp
                         ' text from that position: "C:\d\a.dat" becomes "C:\d\a_dat_intp.qd".
                         For IndexBuf = Len(name) To 1 Step -1
                             StrBuffer = Mid(name, IndexBuf, 1)
-                            If StrBuffer = "\" Then
+                            If StrBuffer = IO.Path.DirectorySeparatorChar Then
                                 IndexBufBack = Len(name)
                                 SaveName = name & "_" & Trim(Identifier) & ".qd"
                                 Exit For
                             ElseIf StrBuffer = "." Then
-                                If Right(Trim(name), 3) = ".qd" Then
+                                If Strings.Right(Trim(name), 3) = ".qd" Then
                                     IndexBufBack = IndexBuf - 1
                                     SaveName =
                                 Mid(name, 1, IndexBufBack) & "_" & Trim(Identifier) & ".qd"
@@ -1635,12 +1617,12 @@ Partial Public Class MulEIntp
                     Case 1      'selected .qd file
                         For IndexBuf = Len(name) To 1 Step -1
                             StrBuffer = Mid(name, IndexBuf, 1)
-                            If StrBuffer = "\" Then                        'File Name Only
+                            If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
                                 IndexBufBack = Len(name)
                                 SaveName = name & "_" & Trim(Identifier) & ".ex3"  'Save File name
                                 Exit For
                             ElseIf StrBuffer = "." Then                   'Find Separator "."
-                                If Right(Trim(name), 3) = ".qd" Then
+                                If Strings.Right(Trim(name), 3) = ".qd" Then
                                     IndexBufBack = IndexBuf - 1
                                     SaveName = Mid(name, 1, IndexBufBack) & "_" & Trim(Identifier) & ".ex3" 'Save File name
                                     Exit For
@@ -1706,12 +1688,12 @@ Partial Public Class MulEIntp
                     Case 1 'selected .qd file
                         For IndexBuG = Len(Name) To 1 Step -1
                             StrBuffer = Mid(Name, IndexBuG, 1)
-                            If StrBuffer = "\" Then                        'File Name Only
+                            If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
                                 IndexBufBack = Len(Name)
                                 SaveName = Name & "_" & Trim(Identifier) & ".mt"  'Save File name
                                 Exit For
                             ElseIf StrBuffer = "." Then                   'Find Separator "."
-                                If Right(Trim(Name), 3) = ".qd" Then
+                                If Strings.Right(Trim(Name), 3) = ".qd" Then
                                     IndexBufBack = IndexBuG - 1
                                     SaveName = Mid(Name, 1, IndexBufBack) & "_" & Trim(Identifier) & ".mt" 'Save File name
                                     Exit For
@@ -1728,7 +1710,7 @@ Partial Public Class MulEIntp
 
                 SaveName = Mid(Name, 1, Len(Name) - 4) & "_" & Trim(Identifier) & ".mt"
             Case 2
-                Exit Sub
+                SaveName = Mid(Name, 1, Len(Name) - 3) & "_" & Trim(Identifier) & ".mt"
         End Select
         'Routine
         If Flg_OverWrite = 0 Then
@@ -1763,7 +1745,7 @@ Partial Public Class MulEIntp
         'Get the Original File Name Only
         For IndexBuf = Len(name) To 1 Step -1
             StrBuffer = Mid(name, IndexBuf, 1)
-            If StrBuffer = "\" Then                        'File Name Only
+            If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
                 FoldName = Mid(name, IndexBuf + 1)
                 Exit For
             ElseIf IndexBuf = 1 Then
@@ -1779,7 +1761,7 @@ Partial Public Class MulEIntp
                         For IndexBuf = Len(FoldName) To 1 Step -1
                             StrBuffer = Mid(FoldName, IndexBuf, 1)
                             If StrBuffer = "." Then
-                                If Right(Trim(FoldName), 3) = ".qd" Then
+                                If Strings.Right(Trim(FoldName), 3) = ".qd" Then
                                     FoldName = Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".qd"
                                     Exit For
                                 Else
@@ -1853,7 +1835,7 @@ Partial Public Class MulEIntp
         'Get the Original File Name Only
         For IndexBuG = Len(name) To 1 Step -1
             StrBuffer = Mid(name, IndexBuG, 1)
-            If StrBuffer = "\" Then                        'File Name Only
+            If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
                 FoldName = Mid(name, IndexBuG + 1)
                 Exit For
             ElseIf IndexBuG = 1 Then
@@ -1869,7 +1851,7 @@ Partial Public Class MulEIntp
                         For IndexBuG = Len(FoldName) To 1 Step -1
                             StrBuffer = Mid(FoldName, IndexBuG, 1)
                             If StrBuffer = "." Then                   'Find Separator "."
-                                If Right(Trim(FoldName), 3) = ".qd" Then
+                                If Strings.Right(Trim(FoldName), 3) = ".qd" Then
                                     FoldName =
                                    Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".ex3" 'Save File name
                                     Exit For
@@ -1928,7 +1910,7 @@ Partial Public Class MulEIntp
         'Get the Original File Name Only
         For IndexBuG = Len(name) To 1 Step -1
             StrBuffer = Mid(name, IndexBuG, 1)
-            If StrBuffer = "\" Then                        'File Name Only
+            If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
                 FoldName = Mid(name, IndexBuG + 1)
                 Exit For
             ElseIf IndexBuG = 1 Then
@@ -1944,7 +1926,7 @@ Partial Public Class MulEIntp
                         For IndexBuG = Len(FoldName) To 1 Step -1
                             StrBuffer = Mid(FoldName, IndexBuG, 1)
                             If StrBuffer = "." Then                   'Find Separator "."
-                                If Right(Trim(FoldName), 3) = ".qd" Then
+                                If Strings.Right(Trim(FoldName), 3) = ".qd" Then
                                     FoldName =
                                    Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".mt" 'Save File name
                                     Exit For
@@ -2166,7 +2148,7 @@ Partial Public Class MulEIntp
         Try
             Select Case Flg_DetectionMode
                 Case 0        'Trans
-                    For Index = 0 To Datapoints - Index
+                    For Index = 0 To Datapoints - 1
                         ' Transmission: Mt = -ln(It / I0). Example: I0 1000 and It 368 give about
                         ' 0.9997. A zero or negative ratio gives Infinity or NaN and no exception.
                         Mt(Index) = -(Math.Log((It(Index) / I0(Index))))

@@ -44,4 +44,13 @@ Namespace My
             End Get
         End Property
     End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As Global.MultiEnergyInterpolation.My.MySettings
+            Get
+                Return Global.MultiEnergyInterpolation.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
