@@ -8,32 +8,11 @@ Partial Public Class MDSmooth
 
 
 #Region " Daten der Messpunkte "          'X-Achse  E == Energie in [eV] , Y-Achse Mt = rohe ungeglättete Daten Datenpunkte 0..Stop der Messung
-    Private Mt() As Double          'Input externe Parameter (Y1... Mt von der Data calibration 
-    ''' <summary>
-    ''' Shared scratch array: every smoothing routine writes its result here, and DoSmoothing copies
-    ''' it into the block array before the next block runs.
-    ''' </summary>
-    Private Mt_Smooth_Cal() As Double 'geglättete Mt Daten von der Data-Calibration mit Verfahrensnr_Block_Cal
-    Private Mt_Smooth_Block1() As Double 'geglättete Mt Daten von Block 1 mit Verfahrensnr_Block_Block1
-    Private Mt_Smooth_Block2() As Double 'geglättete Mt Daten von Block 2 mit Verfahrensnr_Block_Block2
-    Private Mt_Smooth_Block3() As Double 'geglättete Mt Daten von Block 3 mit Verfahrensnr_Block_Block3
-    Private Mt_Smooth_Block4() As Double 'geglättete Mt Daten von Block 4 mit Verfahrensnr_Block_Block4 
-    Private Mt_Smooth() As Double   'geglättete Mt Daten
     '------------------
-    Private I0_cps() As Double      'I0_cps Mean ohne Fehlerkorrektur wurde nachdem glätten auf eingelesene Dwelltime umgerechnet, Y-Achse Detektor und nicht Energieansicht 
-    Private I0_cps_Smooth_Cal() As Double '  geglättete Daten I0_cps Mean Data calibration
-    Private I0_cps_Smooth_Block1() As Double '  geglättete Daten I0_cps Mean Block1
-    Private I0_cps_Smooth_Block2() As Double '  geglättete Daten I0_cps Mean Block2
-    Private I0_cps_Smooth_Block3() As Double '  geglättete Daten I0_cps Mean Block3
-    Private I0_cps_Smooth_Block4() As Double '  geglättete Daten I0_cps Mean Block4
-    Private I0_cps_Smooth() As Double
 
-    Private I0_Smooth() As Double   ' geglättet  I0_mean
-    Private It_Smooth() As Double   ' I(t) geglättete Daten
     '------------------
 
 
-    Private Flg_DoSmoothing As Integer   'wenn 1, so wird geglättet nach dem Einlesen{0/1}
 #End Region
 
     'berechnet die Glättung

@@ -64,12 +64,12 @@ Partial Public Class MDSmooth
         '----- Select file format 
         Flg_FileFormat = 1
         Flg_SaveFileFormat = 1
-        Dim SelectForm1 As New MDSSelectF()
+        Dim SelectForm1 As New MEIntSelectF()
         ' The format dialog is shown again until it returns OK, so the form cannot open without a
         ' confirmed format choice. The defaults set just above stay in effect unless the dialog
         ' changes them.
         While (SelectForm1.ShowDialog() <> DialogResult.OK)
-            SelectForm1 = New MDSSelectF()
+            SelectForm1 = New MEIntSelectF()
         End While
         '----- Set Labels
         '--- File Format
@@ -168,20 +168,20 @@ Partial Public Class MDSmooth
                         ' With the "all files" filter, any extension can arrive here. Known output
                         ' or other formats (.ex3, .rex, .intp, .qc, .sm, .mt) are skipped without
                         ' a message. A .qd file gets flag 0 and any other file gets flag 1.
-                        If Right(Trim(File_Name), 4) = ".ex3" Then
+                        If Strings.Right(Trim(File_Name), 4) = ".ex3" Then
                             ' nn is left unchanged, so the file is not added.
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 4) = ".rex" Then
+                        ElseIf Strings.Right(Trim(File_Name), 4) = ".rex" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 5) = ".intp" Then
+                        ElseIf Strings.Right(Trim(File_Name), 5) = ".intp" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".qc" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".qc" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".sm" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".sm" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".mt" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".mt" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".qd" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".qd" Then
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 0 : nn = nn + 1
                         Else
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 1 : nn = nn + 1
@@ -223,7 +223,7 @@ Partial Public Class MDSmooth
                         File_Name = FilePath
                         ' The dialog filter can be bypassed by typing a name, so the extension is
                         ' checked again. Names without .ex3 are dropped.
-                        If Right(File_Name, 4) = ".ex3" Then
+                        If Strings.Right(File_Name, 4) = ".ex3" Then
                             ReadFileName(nn) = File_Name : nn = nn + 1
                         End If
                         If nn = 1000 Then
@@ -255,7 +255,7 @@ Partial Public Class MDSmooth
                         File_Name = FilePath
                         ' Only names ending in .mt are kept. Other names are dropped without a
                         ' message.
-                        If Right(File_Name, 3) = ".mt" Then
+                        If Strings.Right(File_Name, 3) = ".mt" Then
                             ReadFileName(nn) = File_Name : nn = nn + 1
                         End If
                         If nn = 1000 Then
@@ -299,19 +299,19 @@ Partial Public Class MDSmooth
                     nn = NumFiles
                     For Each FilePath As String In fd.FileNames
                         File_Name = FilePath
-                        If Right(Trim(File_Name), 4) = ".ex3" Then
+                        If Strings.Right(Trim(File_Name), 4) = ".ex3" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 4) = ".rex" Then
+                        ElseIf Strings.Right(Trim(File_Name), 4) = ".rex" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 5) = ".intp" Then
+                        ElseIf Strings.Right(Trim(File_Name), 5) = ".intp" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".qc" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".qc" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".sm" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".sm" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".mt" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".mt" Then
                             nn = nn
-                        ElseIf Right(Trim(File_Name), 3) = ".qd" Then
+                        ElseIf Strings.Right(Trim(File_Name), 3) = ".qd" Then
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 0 : nn = nn + 1
                         Else
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 1 : nn = nn + 1
@@ -344,7 +344,7 @@ Partial Public Class MDSmooth
                     nn = NumFiles
                     For Each FilePath As String In fd.FileNames
                         File_Name = FilePath
-                        If Right(File_Name, 4) = ".ex3" Then
+                        If Strings.Right(File_Name, 4) = ".ex3" Then
                             ReadFileName(nn) = File_Name : nn = nn + 1
                         End If
                         If nn = 1000 Then
@@ -374,7 +374,7 @@ Partial Public Class MDSmooth
                     nn = NumFiles
                     For Each FilePath As String In fd.FileNames
                         File_Name = FilePath
-                        If Right(File_Name, 3) = ".mt" Then
+                        If Strings.Right(File_Name, 3) = ".mt" Then
                             ReadFileName(nn) = File_Name : nn = nn + 1
                         End If
                         If nn = 1000 Then

@@ -12,18 +12,9 @@ Partial Public Class MDSmooth
 
     'EX3 data
 
-    Dim Angle_Cal() As Double
-
-    Dim I0() As Double
-    Dim It() As Double
-    Dim It_cps() As Double
 
 
-    Dim Flg_SaveFolder As Integer
-    Dim Flg_SetSmoothBlocks As Integer
-    Dim Flg_ReadData As Integer
-    Dim Flg_CheckSmoothArea As Integer
-    Dim Flg_SaveData As Integer
+
 
 #End Region
 

@@ -335,7 +335,7 @@ Partial Public Class MDSmooth
                         ' it also does for a Flg other than 0 or 1.
                         For i = Microsoft.VisualBasic.Len(name) To 1 Step -1
                             Ch = Microsoft.VisualBasic.Mid(name, i, 1)
-                            If Ch = "\" Then
+                            If Ch = IO.Path.DirectorySeparatorChar Then
                                 Ans = Microsoft.VisualBasic.Len(name)
                                 SaveName = name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".qd"
                                 Exit For
@@ -443,7 +443,7 @@ Partial Public Class MDSmooth
                     Case 1
                         For i = Microsoft.VisualBasic.Len(name) To 1 Step -1
                             Data = Microsoft.VisualBasic.Mid(name, i, 1)
-                            If Data = "\" Then
+                            If Data = IO.Path.DirectorySeparatorChar Then
                                 Ans = Microsoft.VisualBasic.Len(name)
                                 SaveName = name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".ex3"
                                 Exit For
@@ -510,8 +510,8 @@ Partial Public Class MDSmooth
     End Sub
 
     ''' <summary>
-    ''' Writes the unsmoothed Mt against Energy, with no header or end marker. Names follow the same
-    ''' rules as SaveExData but end in ".mt", and the ST format writes nothing.
+    ''' Writes the smoothed Mt against Energy, with no header or end marker. Names follow the same
+    ''' rules as SaveExData but end in ".mt".
     ''' </summary>
     Private Sub SaveMtFile(ByVal Name As String, ByVal Points As Integer, _
                            ByVal Flg As Integer, ByRef SaveName As String)
@@ -532,7 +532,7 @@ Partial Public Class MDSmooth
                     Case 1
                         For i = Microsoft.VisualBasic.Len(Name) To 1 Step -1
                             Data = Microsoft.VisualBasic.Mid(Name, i, 1)
-                            If Data = "\" Then
+                            If Data = IO.Path.DirectorySeparatorChar Then
                                 Ans = Microsoft.VisualBasic.Len(Name)
                                 SaveName = Name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
                                 Exit For
@@ -558,7 +558,7 @@ Partial Public Class MDSmooth
                     "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
 
             Case 2   'ST Format
-                Exit Sub
+                SaveName = (Microsoft.VisualBasic.Mid(Name, 1, Microsoft.VisualBasic.Len(Name) - 3)) & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
 
         End Select
 
@@ -574,7 +574,7 @@ Partial Public Class MDSmooth
         'Mt
         For i = 0 To (Points - 1)
             PrintLine(MtFile, Format(Energy(i), "######.00000000"), TAB(17), _
-                Format(Mt(i), "0.00000000"))
+                Format(Mt_Smooth(i), "0.00000000"))
         Next
 
         FileClose()
@@ -603,7 +603,7 @@ Partial Public Class MDSmooth
         Do Until (i < 1)            'data path analisys
 
             Ch = Mid(name, i, 1)
-            If Ch = "\" Then
+            If Ch = IO.Path.DirectorySeparatorChar Then
                 ShortName = Mid(name, i + 1)
                 Exit Do
             ElseIf i = 1 Then

@@ -21,7 +21,7 @@ Partial Public Class MDSmooth
         ' it.
         For i = len1 To 1 Step -1
             FChar = Mid(name, i, 1)
-            If FChar = "\" Then
+            If FChar = IO.Path.DirectorySeparatorChar Then
                 File_name = Mid(name, i + 1)
                 Exit For
             ElseIf i = 1 Then
@@ -45,7 +45,7 @@ Partial Public Class MDSmooth
                             If FChar = "." Then
                                 ' Inside this branch only a ".qd" ending is dropped whole. Any
                                 ' other extension is kept in the name as "_ext".
-                                If Right(Trim(File_name), 3) = ".qd" Then
+                                If Strings.Right(Trim(File_name), 3) = ".qd" Then
                                     File_name = Mid(File_name, 1, Len(File_name) - 3) & "_" & Trim(Identifier) & ".ex3"
                                 Else
                                     ' Replace with a start position returns only the text from
@@ -119,7 +119,7 @@ Partial Public Class MDSmooth
         FChar = ""
         For i = len1 To 1 Step -1
             FChar = Mid(name, i, 1)
-            If FChar = "\" Then
+            If FChar = IO.Path.DirectorySeparatorChar Then
                 File_name = Mid(name, i + 1)
                 Exit For
             ElseIf i = 1 Then
@@ -139,7 +139,7 @@ Partial Public Class MDSmooth
                         For i = len1 To 1 Step -1
                             FChar = Mid(File_name, i, 1)
                             If FChar = "." Then
-                                If Right(Trim(File_name), 3) = ".qd" Then
+                                If Strings.Right(Trim(File_name), 3) = ".qd" Then
                                     File_name = Mid(File_name, 1, Len(File_name) - 3) & "_" & Trim(Identifier) & ".mt"
                                 Else
                                     ' As in the ex3 writer, "abc.xd" becomes "abc_xd_ID.mt". Only
@@ -456,7 +456,7 @@ Partial Public Class MDSmooth
     End Function
 
     Private Sub ButSelectFormat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButSelectFormat.Click
-        Dim DialogSelectF As New MDSSelectF
+        Dim DialogSelectF As New MEIntSelectF
         If DialogSelectF.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             ' After a new format is confirmed, files must be added again before smoothing can run.
             ButDataSmoothing.Enabled = False
