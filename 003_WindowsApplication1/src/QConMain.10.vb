@@ -36,7 +36,7 @@ Partial Public Class QConMain
                     ' no extension, so the whole path is kept and only a suffix is added.
                     For StColNum = cLen To 1 Step -1
                         [cChar] = Mid$(ReadFileName, StColNum, 1)
-                        If [cChar] = "\" Then
+                        If [cChar] = IO.Path.DirectorySeparatorChar Then
                             cLen = Len(ReadFileName)
                             If Flg_RawData = 1 Then
                                 'SmoothedFileSaveToolStripMenuItem.Enabledが真ならスムージングファイルの保存ルーチン
@@ -186,7 +186,7 @@ Partial Public Class QConMain
                     ' Same name-building rule as the .qd case.
                     For StColNum = cLen To 1 Step -1
                         [cChar] = Mid$(ReadFileName, StColNum, 1)
-                        If [cChar] = "\" Then
+                        If [cChar] = IO.Path.DirectorySeparatorChar Then
                             cLen = Len(ReadFileName)
                             If Flg_RawData = 1 Then
                                 'SmoothedFileSaveToolStripMenuItem.Enabledが真ならスムージングファイルの保存ルーチン
@@ -316,7 +316,7 @@ Partial Public Class QConMain
                     ' Same name-building rule as the .qd case.
                     For StColNum = cLen To 1 Step -1
                         [cChar] = Mid$(ReadFileName, StColNum, 1)
-                        If [cChar] = "\" Then
+                        If [cChar] = IO.Path.DirectorySeparatorChar Then
                             cLen = Len(ReadFileName)
                             If Flg_RawData = 1 Then
                                 'SmoothedFileSaveToolStripMenuItem.Enabledが真ならスムージングファイルの保存ルーチン

@@ -247,6 +247,8 @@ Partial Public Class QConMain
                 ' Catches end-of-file, conversion and selection errors alike, so the user sees a
                 ' single message for all of them.
                 MessageBox.Show("Read File Error", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Finally
+                FileClose()
             End Try
         End If
     End Sub

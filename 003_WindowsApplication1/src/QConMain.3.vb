@@ -278,14 +278,14 @@ Partial Public Class QConMain
         Measure_Mode = Mid(Inputdata, 12, 12)
         'Transmittance or Fluorescence
         If Trim(Measure_Mode) = "Fluorescence" Then
-            PublicVariable.Mode_Flg = 1
-            RButFluo.Select()
+            PublicVariable.Flg_DetectionMode = 1
+            RButFluo.Checked = True
         ElseIf Trim(Measure_Mode) = "Transmission" Then
-            PublicVariable.Mode_Flg = 0
-            RButTrans.Select()
+            PublicVariable.Flg_DetectionMode = 0
+            RButTrans.Checked = True
         Else
-            PublicVariable.Mode_Flg = 1
-            RButFluo.Select()
+            PublicVariable.Flg_DetectionMode = 1
+            RButFluo.Checked = True
         End If
 
         PF_Header(5) = Inputdata
@@ -510,12 +510,12 @@ Partial Public Class QConMain
     Private Sub CalcEnergy()
         Dim k As Integer = 0
 
-        If PublicVariable.Angle_Flg = 0 Then
+        If PublicVariable.Flg_Angle = 0 Then
             'Obs data
             For k = 0 To DataPoints - 1
                 Energy(k) = Math.Round(PublicFunc.cAtoE(Angle_Obs(k)), 8)
             Next k
-        ElseIf PublicVariable.Angle_Flg = 1 Then
+        ElseIf PublicVariable.Flg_Angle = 1 Then
             'Cal data
             For k = 0 To DataPoints - 1
                 Energy(k) = Math.Round(PublicFunc.cAtoE(Angle_Cal(k)), 8)
@@ -534,12 +534,12 @@ Partial Public Class QConMain
     Private Sub CalcMt()
         Dim k As Integer = 0
 
-        If PublicVariable.Mode_Flg = 1 Then
+        If PublicVariable.Flg_DetectionMode = 1 Then
             'Fluorescence = 1
             For k = 0 To DataPoints - 1
                 Mt(k) = Math.Round(It(k) / I0(k), 8)
             Next k
-        ElseIf PublicVariable.Mode_Flg = 0 Then
+        ElseIf PublicVariable.Flg_DetectionMode = 0 Then
             'Transmittance = 0
             For k = 0 To DataPoints - 1
                 Mt(k) = Math.Round(-Math.Log(It(k) / I0(k)), 8)

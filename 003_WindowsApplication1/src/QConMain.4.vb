@@ -564,11 +564,11 @@ Partial Public Class QConMain
         ' While Flg_Read is 1, changing the button does not recalculate, redraw or clear anything.
         If Flg_Read = 1 Then Exit Sub
         If RButFluo.Checked = True Then
-            PublicVariable.Mode_Flg = 1
+            PublicVariable.Flg_DetectionMode = 1
             Measure_Mode = "Fluorescence"
 
         Else
-            PublicVariable.Mode_Flg = 0
+            PublicVariable.Flg_DetectionMode = 0
             Measure_Mode = "Transmission"
         End If
         ' Mt has to be recalculated before PlotReadData, because the plot takes its Mt axis from
@@ -591,9 +591,9 @@ Partial Public Class QConMain
     Private Sub RButAngleCalc_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RButAngleCalc.CheckedChanged
         If Flg_Read = 1 Then Exit Sub
         If RButAngleCalc.Checked = True Then
-            PublicVariable.Angle_Flg = 1
+            PublicVariable.Flg_Angle = 1
         Else
-            PublicVariable.Angle_Flg = 0
+            PublicVariable.Flg_Angle = 0
         End If
         ' Energy has to be recalculated before plotting, because the energy axis and labels come
         ' from MaxEnergy and MinEnergy.

@@ -370,7 +370,7 @@ Partial Public Class QConMain
                     ' value.
                     Do While (i >= 1)
                         s = Mid(ReadFileName, i, 1)
-                        If s = "\" Then
+                        If s = IO.Path.DirectorySeparatorChar Then
                             j = Len(ReadFileName)
                             SaveFileName = Mid(ReadFileName, 1, j)
                             Exit Do
@@ -452,7 +452,7 @@ Partial Public Class QConMain
                     i = Len(ReadFileName)
                     Do While (i >= 1)
                         s = Mid(ReadFileName, i, 1)
-                        If s = "\" Then
+                        If s = IO.Path.DirectorySeparatorChar Then
                             j = Len(ReadFileName)
                             SaveFileName = Mid(ReadFileName, 1, j)
                             Exit Do

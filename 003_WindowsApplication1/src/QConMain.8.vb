@@ -25,7 +25,7 @@ Partial Public Class QConMain
                 'process filename
                 For a = Len(PublicVariable.ReadFileName) To 1 Step -1
                     NameTemp = Mid$(PublicVariable.ReadFileName, a, 1)   ' find the char "." or "\"
-                    If NameTemp = "\" Then
+                    If NameTemp = IO.Path.DirectorySeparatorChar Then
                         Dim i As Integer
                         i = Len(PublicVariable.ReadFileName)
                         PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
@@ -110,7 +110,7 @@ Partial Public Class QConMain
                 'process filename
                 For a = Len(PublicVariable.ReadFileName) To 1 Step -1
                     NameTemp = Mid$(PublicVariable.ReadFileName, a, 1)   ' find the char "." or "\"
-                    If NameTemp = "\" Then
+                    If NameTemp = IO.Path.DirectorySeparatorChar Then
                         Dim i As Integer
                         i = Len(PublicVariable.ReadFileName)
                         PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
@@ -209,7 +209,7 @@ Partial Public Class QConMain
                 'process filename
                 For a = Len(PublicVariable.ReadFileName) To 1 Step -1
                     NameTemp = Mid$(PublicVariable.ReadFileName, a, 1)   ' find the char "." or "\"
-                    If NameTemp = "\" Then
+                    If NameTemp = IO.Path.DirectorySeparatorChar Then
                         Dim i As Integer
                         i = Len(PublicVariable.ReadFileName)
                         PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"

@@ -576,6 +576,7 @@ Partial Class QConMain
         Me.PicBGraph.Location = New System.Drawing.Point(38, 305)
         Me.PicBGraph.Name = "PicBGraph"
         Me.PicBGraph.Size = New System.Drawing.Size(389, 310)
+        Me.PicBGraph.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
         Me.PicBGraph.TabIndex = 32
         Me.PicBGraph.TabStop = False
         '

@@ -22,4 +22,8 @@ Module PublicVariable
     Public Flg_DetectionMode As Integer
     Public Flg_Angle As Integer
 
+    Public ReadFileName As String
+    Public SaveFileName As String
+    Public BL_Dcryst As Double
+
 End Module
