@@ -411,7 +411,7 @@ Public Class ECMain
         ' as "Can Not Save a File".
         For i = bytelen To 1 Step -1
             CH = Mid(name, i, 1)
-            If CH = "\" Then
+            If CH = IO.Path.DirectorySeparatorChar Then
                 fname = Mid(name, i + 1)
                 Exit For
             End If

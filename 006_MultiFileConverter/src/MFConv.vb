@@ -686,7 +686,7 @@ Public Class MFConv
             Select Case Flg_Mode
                 Case 0           'When "Transmission" is selected
                     'Mt = -Ln(It/I0)
-                    For i = 0 To DataPoints - i
+                    For i = 0 To DataPoints - 1
                         Mt(i) = -Log(It(i) / I0(i))
                     Next i
 
@@ -737,7 +737,7 @@ Public Class MFConv
             Case 1
                 For j = Len(Name) To 1 Step -1
                     Moji = Mid(Name, j, 1)
-                    If Moji = "\" Then
+                    If Moji = IO.Path.DirectorySeparatorChar Then
                         k = Len(Name)
                         SaveName = Name & ".ex3"
                         Exit For
@@ -825,7 +825,7 @@ Public Class MFConv
             Case 1
                 For j = Len(Name) To 1 Step -1
                     Moji = Mid(Name, j, 1)
-                    If Moji = "\" Then
+                    If Moji = IO.Path.DirectorySeparatorChar Then
                         k = Len(Name)
                         SaveName = Name & ".mt"
                         Exit For
@@ -886,7 +886,7 @@ Public Class MFConv
         j = Len(Name)
         Do While j >= 1
             Moji = Mid(Name, j, 1)
-            If Moji = "\" Then
+            If Moji = IO.Path.DirectorySeparatorChar Then
                 Ex3FileName = Mid(Name, j + 1)
                 Exit Do
 
@@ -988,7 +988,7 @@ Public Class MFConv
         j = Len(Name)
         Do While j >= 1
             Moji = Mid(Name, j, 1)
-            If Moji = "\" Then
+            If Moji = IO.Path.DirectorySeparatorChar Then
                 MtFileName = Mid(Name, j + 1)
                 Exit Do
 

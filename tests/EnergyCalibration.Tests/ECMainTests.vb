@@ -37,4 +37,21 @@ Public Class ECMainTests
         Assert.Equal(Path.Combine(dir, "s1_c.ex3"), f.TbSaveFileNames.Text.Trim())
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub SaveRulesAndUnreadableFile()
+        Dim dir = NewFolder()
+        Dim other = NewFolder()
+        Dim s1 = WriteEx3(dir, "s1.ex3")
+        Dim bad = Path.Combine(dir, "bad.ex3")
+        IO.File.WriteAllText(bad, "[EX_DATA]" & vbCrLf & "8970.5 0.25" & vbCrLf & "8971.0 0.5" & vbCrLf)
+        Calibrate({s1}, "1")
+        Dim log = Calibrate({s1, bad}, "2").TbSaveFileNames.Text
+        Assert.Equal({"Same file name exists, Skipped", "Can not Read Data"}, log.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
+        Assert.Equal(8971.5, Numbers(IO.File.ReadAllLines(Path.Combine(dir, "s1_c.ex3"))(3))(0))
+        Calibrate({s1}, "2", overwrite:=True)
+        Assert.Equal(8972.5, Numbers(IO.File.ReadAllLines(Path.Combine(dir, "s1_c.ex3"))(3))(0))
+        Calibrate({s1}, "-0.5", saveFolder:=other)
+        Assert.Equal(8970.0, Numbers(IO.File.ReadAllLines(Path.Combine(other, "s1_c.ex3"))(3))(0))
+    End Sub
 End Class

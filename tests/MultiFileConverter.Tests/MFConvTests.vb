@@ -45,4 +45,57 @@ Public Class MFConvTests
         Next
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub ConversionOptionsChangeEnergyAndMt()
+        Dim dir = NewFolder()
+        Dim file = WritePf(Path.Combine(dir, "s1.qd"), D, Rows)
+        Convert({file}, Sub(f)
+                            f.RButFluo.Checked = True
+                            f.CBEtoAConstant.SelectedIndex = 1
+                        End Sub)
+        Dim t = Table(Path.Combine(dir, "s1.ex3"))
+        Assert.Equal(BraggEnergy(12398.1, D, Rows(1, 1)), t(1)(0), 6)
+        Assert.Equal(Rows(1, 4) / Rows(1, 3), t(1)(1), 6)
+        Convert({file}, Sub(f)
+                            f.RButAngleCalc.Checked = True
+                            f.CBoverwrite.Checked = True
+                        End Sub)
+        t = Table(Path.Combine(dir, "s1.ex3"))
+        Assert.Equal(BraggEnergy(12398.52, D, Rows(1, 0)), t(1)(0), 6)
+        Assert.Equal(-Math.Log(Rows(1, 4) / Rows(1, 3)), t(1)(1), 6)
+    End Sub
+
+    <Fact>
+    Public Sub OutputNamesFormatsAndSaveRules()
+        Dim dir = Path.Combine(NewFolder(), "run.1")
+        Dim other = NewFolder()
+        Directory.CreateDirectory(dir)
+        Dim files = {WritePf(Path.Combine(dir, "s1.qd"), D, Rows), WritePf(Path.Combine(dir, "s2.dat"), D, Rows), WritePf(Path.Combine(dir, "run5"), D, Rows)}
+        Dim log = Convert(files).TbSaveFileNames.Text
+        Assert.Equal({"s1.ex3", "s2_dat.ex3", "run5.ex3"}.Select(Function(n) Path.Combine(dir, n)), log.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        Assert.Equal("Same file name exists, Skipped", Convert({files(0)}).TbSaveFileNames.Text.Trim())
+        Convert(files, Sub(f)
+                           f.RButSelectMtFile.Checked = True
+                           f.CBSaveSameFolder.Checked = False
+                           SetField(f, "SaveFilePath", other)
+                       End Sub)
+        For Each n In {"s1.mt", "s2_dat.mt", "run5.mt"}
+            Dim lines = IO.File.ReadAllLines(Path.Combine(other, n))
+            Assert.Equal(3, lines.Length)
+            Assert.Equal(-Math.Log(Rows(0, 4) / Rows(0, 3)), Numbers(lines(0))(1), 6)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FullTableOf8912Rows()
+        Dim dir = NewFolder()
+        Dim full = New Double(8911, 4) {}
+        For i = 0 To 8911
+            full(i, 0) = 20 - 0.001 * i : full(i, 1) = full(i, 0) : full(i, 2) = 1 : full(i, 3) = 100000 : full(i, 4) = 50000
+        Next
+        Dim f = Convert({WritePf(Path.Combine(dir, "s1.qd"), D, full)})
+        Assert.Equal(Path.Combine(dir, "s1.ex3"), f.TbSaveFileNames.Text.Trim())
+        Assert.Equal(8912, Table(Path.Combine(dir, "s1.ex3")).Length)
+    End Sub
 End Class
