@@ -310,7 +310,7 @@ namespace CSVFileCreater
                 return;
             }
             int i, j, k, l, m, n, o, p,q;
-            string TempFilenameWithPath, TempFileName;
+            string TempFilenameWithPath, TempFileName, TempFilePath;
             int TempQCRep;
             DateTime[] TempStartTime,TempEndTime;
             // The temporaries are sized 1000 to match the second dimension of the per-scan arrays.
@@ -329,6 +329,7 @@ namespace CSVFileCreater
                         {
                             //一本目のファイルの情報をテンポラリに入れる
                             TempFilenameWithPath = QCFileNamewithPath[j];
+                            TempFilePath = QCFilePath[j];
                             TempFileName = QCFileName[j];
                             TempQCRep = QCRepetition[j];
                             // Only the first QCRepetition entries of each row are copied. Slots
@@ -342,6 +343,7 @@ namespace CSVFileCreater
                             }
                             //二本目のファイルの情報を一本目にコピー
                             QCFileNamewithPath[j] = QCFileNamewithPath[i];
+                            QCFilePath[j] = QCFilePath[i];
                             QCFileName[j] = QCFileName[i];
                             QCRepetition [j]= QCRepetition[i];
                             for (m = 0, n = QCRepetition[i] - 1; m <= n; m++)
@@ -352,6 +354,7 @@ namespace CSVFileCreater
                             }
                             //テンポラリに記録しておいた情報を二本目にコピー
                             QCFileNamewithPath[i] = TempFilenameWithPath;
+                            QCFilePath[i] = TempFilePath;
                             QCFileName[i] = TempFileName;
                             QCRepetition[i] = TempQCRep;
                             for (m = 0, o = TempQCRep - 1; m <= o; m++)
@@ -958,10 +961,10 @@ namespace CSVFileCreater
                     {
                         case 0:
                             j = Convert.ToInt32(NudMaxDataNumber.Value);
-                            // Works out how many output files the split needs: ceiling of (NumData
-                            // - 1) over the per-file maximum j. For example, NumData 600 and j 255
-                            // give ceiling(599 / 255) = 3 files.
-                            o = Convert.ToInt32(Math.Round(Math.Ceiling((double)(NumData - 1) / (double)j))); //データファイルの数
+                            // Works out how many output files the split needs: ceiling of NumData
+                            // over the per-file maximum j. For example, NumData 600 and j 255
+                            // give ceiling(600 / 255) = 3 files.
+                            o = Convert.ToInt32(Math.Round(Math.Ceiling((double)NumData / (double)j))); //データファイルの数
                             // Removes the four-character ".csv" extension so the part number can
                             // go before it.
                             DataFileName = Strings.Mid( Trim(SaveFileName), 1, Strings.Len(Trim(SaveFileName)) - 4);//最後の.csvを取って入れる
@@ -1001,9 +1004,9 @@ namespace CSVFileCreater
                     {
                         case 0:
                             j = Convert.ToInt32(NudMaxDataNumber.Value);
-                            // Same split count as in the CSV branch: ceiling((NumData - 1) / j)
+                            // Same split count as in the CSV branch: ceiling(NumData / j)
                             // files.
-                            o = Convert.ToInt32(Math.Round(Math.Ceiling((double)(NumData - 1) / (double)j))); //データファイルの数
+                            o = Convert.ToInt32(Math.Round(Math.Ceiling((double)NumData / (double)j))); //データファイルの数
                             // Removes the four-character ".dat" extension so the part number can
                             // go before it.
                             DataFileName = Strings.Mid(Trim(SaveFileName), 1, Strings.Len(Trim(SaveFileName)) - 4); //最後の.datを取って入れる
@@ -1723,12 +1726,10 @@ namespace CSVFileCreater
             Flg_ReadData = 0;
             if (rep != 0)
             {
-                // Only the first X value is compared, and it must match exactly. The loop runs
-                // twice over that same point, so a later file passes even if the rest of its k
-                // axis differs.
+                // Only the first two X values are compared, and they must match exactly.
                 for (j = 0; j <=1; j++)
                 {
-                    a = XData[0] - XReadData[0];
+                    a = XData[j] - XReadData[j];
                     if (Math.Abs(a) > 0)
                     {
                         Array.Clear(XReadData, 0, 8912);
@@ -2323,7 +2324,7 @@ namespace CSVFileCreater
                     }
                     PrintLine(file_open, ColumnTitle);
                     // Moves the bar inside the write half of its range as rows are written.
-                    ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1 + (double)((NumData - 1) * EndNum) / (NumData - 1) * n / (DataPoints - 1))));
+                    ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1 + (double)EndNum * n / (DataPoints - 1))));
                     Application.DoEvents();
                 }
                 FileClose();
@@ -2355,7 +2356,7 @@ namespace CSVFileCreater
                     PrintLine(file_open);
                 }
                     // The bar still moves for skipped scans, so progress follows the scan index.
-                    ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1) + (double)((NumData - 1) * j) / (NumData - 1)));
+                    ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1) + (double)j));
                     Application.DoEvents();
             }
             FileClose();
