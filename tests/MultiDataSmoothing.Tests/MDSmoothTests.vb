@@ -36,23 +36,12 @@ Public Class MDSmoothTests
             CType(GetField(f, "_CBSmoothPoints" & n), ComboBox).SelectedIndex = 0
             CType(GetField(f, "_CBSmoothstep" & n), ComboBox).SelectedIndex = 0
         Next
-        Dim names = CType(GetField(f, "ReadFileName"), String())
-        Dim kinds = CType(GetField(f, "Flg_qdFile"), Integer())
-        For i = 0 To files.Length - 1
-            names(i) = files(i)
-            kinds(i) = If(files(i).EndsWith(".qd"), 0, 1)
-        Next
-        SetField(f, "NumFiles", files.Length)
+        PickFiles(f, files)
         If setUp IsNot Nothing Then setUp(f)
         CallPrivate(f, "ButDataSmoothing_Click", f, EventArgs.Empty)
         Return f
     End Function
 
-    Private Shared Function Rows(file As String) As Double()()
-        Dim lines = IO.File.ReadAllLines(file)
-        Dim start = Array.IndexOf(lines, "[EX_BEGIN]") + 1
-        Return lines.Skip(start).TakeWhile(Function(l) l <> "" AndAlso l <> "[EX_END]").Select(Function(l) Numbers(l)).ToArray()
-    End Function
 
     ' Five-point moving average and five-point quadratic Savitzky-Golay, ends left as they are.
     Private Shared Function Average(a As Double(), i As Integer) As Double
@@ -69,7 +58,7 @@ Public Class MDSmoothTests
         Dim f = Smooth(1, 1, {WriteSpectrum(Path.Combine(dir, "s1.ex3"))}, {B("7000", "7200", 0)})
         Dim out = Path.Combine(dir, "s1_s.ex3")
         Assert.Equal(out, f.TbSaveFileNames.Text.Trim())
-        Dim t = Rows(out)
+        Dim t = Ex3Rows(out)
         Assert.Equal(12, t.Length)
         For i = 0 To 11
             Assert.Equal(7000 + 10 * i, t(i)(0))
@@ -81,7 +70,7 @@ Public Class MDSmoothTests
     Public Sub TwoBlocksAreSplicedAtTheirBorder()
         Dim dir = NewFolder()
         Smooth(1, 2, {WriteSpectrum(Path.Combine(dir, "s1.ex3"))}, {B("7000", "7050", 0), B("7050", "7090", 1)})
-        Dim t = Rows(Path.Combine(dir, "s1_s.mt"))
+        Dim t = Ex3Rows(Path.Combine(dir, "s1_s.mt"))
         For i = 0 To 11
             Dim expected = If(i < 2, Mt(i), If(i < 5, Average(Mt, i), If(i < 9, SavitzkyGolay(Mt, i), Mt(i))))
             Assert.Equal(expected, t(i)(1), 6)
@@ -112,7 +101,7 @@ Public Class MDSmoothTests
                 Assert.Equal(12.34, data(3)(1), 5)
                 Assert.Equal(10000 * Average(Mt, 3), data(3)(4), 3)
             Else
-                Dim t = Rows(out)
+                Dim t = Ex3Rows(out)
                 Assert.Equal(If(c.Item1 = 0, 0.1, 1) * Average(Mt, 3), t(3)(1), 6)
             End If
         Next
@@ -130,6 +119,6 @@ Public Class MDSmoothTests
                                                            SetField(m, "Flg_SaveFolder", 1)
                                                            SetField(m, "SaveFilePath", other)
                                                        End Sub)
-        Assert.Equal(Average(Mt, 3), Rows(Path.Combine(other, "s1_s.mt"))(3)(1), 6)
+        Assert.Equal(Average(Mt, 3), Ex3Rows(Path.Combine(other, "s1_s.mt"))(3)(1), 6)
     End Sub
 End Class

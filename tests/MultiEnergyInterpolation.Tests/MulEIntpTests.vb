@@ -23,24 +23,13 @@ Public Class MulEIntpTests
         Flg_SaveFileFormat = output
         Dim f As New MulEIntp()
         f.TbIdentifier.Text = "intp"
-        Dim names = CType(GetField(f, "ReadFileName"), String())
-        Dim kinds = CType(GetField(f, "Flg_qdFile"), Integer())
-        For i = 0 To files.Length - 1
-            names(i) = files(i)
-            kinds(i) = If(files(i).EndsWith(".qd"), 0, 1)
-        Next
-        SetField(f, "NumFiles", files.Length)
+        PickFiles(f, files)
         SetField(f, "Flg_IntFileRead", 0)
         If setUp IsNot Nothing Then setUp(f)
         CallPrivate(f, "ButInterpolation_Click", f, EventArgs.Empty)
         Return f
     End Function
 
-    Private Shared Function Rows(file As String) As Double()()
-        Dim lines = IO.File.ReadAllLines(file)
-        Dim start = Array.IndexOf(lines, "[EX_BEGIN]") + 1
-        Return lines.Skip(start).TakeWhile(Function(l) l <> "" AndAlso l <> "[EX_END]").Select(Function(l) Numbers(l)).ToArray()
-    End Function
 
     <Fact>
     Public Sub FormatDialogStoresTheChoices()
@@ -104,7 +93,7 @@ Public Class MulEIntpTests
         Dim out = Path.Combine(dir, "s1_intp.ex3")
         Assert.Equal(out, f.TbSaveFileNames.Text.Trim())
         Assert.Contains("*EX_ATOM=Cu", IO.File.ReadAllLines(out))
-        Dim t = Rows(out)
+        Dim t = Ex3Rows(out)
         Assert.Equal(4, t.Length)
         For Each r In t
             Assert.Equal(0.001 * r(0) - 6, r(1), 6)
@@ -136,7 +125,7 @@ Public Class MulEIntpTests
                 Assert.Contains("Transmission( 2)", lines(5))
                 Assert.Equal(12.15, Numbers(lines(lines.Length - 3))(0), 4)
             ElseIf c.Item1 <> 0 Then
-                Assert.Equal({7005, 1.005}, Rows(out)(0))
+                Assert.Equal({7005, 1.005}, Ex3Rows(out)(0))
             End If
         Next
     End Sub
@@ -151,7 +140,7 @@ Public Class MulEIntpTests
             Flg_DetectionMode = mode
             SetGrid(Math.Round(BraggEnergy(EAfactor, D, 12.21), 8), Math.Round(BraggEnergy(EAfactor, D, 12.11), 8))
             Interpolate(0, 2, {qd}, Sub(f) CType(f.Controls.Find("CBoverwrite", True)(0), CheckBox).Checked = True)
-            Dim t = Rows(Path.Combine(dir, "p1_intp.mt"))
+            Dim t = Ex3Rows(Path.Combine(dir, "p1_intp.mt"))
             Assert.Equal(IntEnergy(0), t(0)(0), 6)
             Assert.Equal(If(mode = 0, -Math.Log(0.4), 0.4), t(0)(1), 6)
             Assert.Equal(If(mode = 0, -Math.Log(0.5), 0.5), t(1)(1), 6)
@@ -172,6 +161,6 @@ Public Class MulEIntpTests
                                                SetField(m, "Flg_SaveFolder", 1)
                                                SetField(m, "SaveFilePath", other)
                                            End Sub)
-        Assert.Equal(2, Rows(Path.Combine(other, "s1_intp.ex3")).Length)
+        Assert.Equal(2, Ex3Rows(Path.Combine(other, "s1_intp.ex3")).Length)
     End Sub
 End Class

@@ -9,24 +9,13 @@ Public Class MFConvTests
     Private Shared Function Convert(files As String(), Optional setUp As Action(Of MFConv) = Nothing) As MFConv
         Dim f As New MFConv()
         f.Show()
-        Dim names = CType(GetField(f, "ReadFileName"), String())
-        Dim kinds = CType(GetField(f, "Flg_qdFile"), Integer())
-        For i = 0 To files.Length - 1
-            names(i) = files(i)
-            kinds(i) = If(files(i).EndsWith(".qd"), 0, 1)
-        Next
-        SetField(f, "NumFiles", files.Length)
+        PickFiles(f, files)
         If setUp IsNot Nothing Then setUp(f)
         f.ButFileConvert.Enabled = True
         f.ButFileConvert.PerformClick()
         Return f
     End Function
 
-    Private Shared Function Table(file As String) As Double()()
-        Dim lines = IO.File.ReadAllLines(file)
-        Dim start = Array.IndexOf(lines, "[EX_BEGIN]") + 1
-        Return lines.Skip(start).TakeWhile(Function(l) l <> "").Select(Function(l) Numbers(l)).ToArray()
-    End Function
 
     <Fact>
     Public Sub ConvertsPfFileToEx3()
@@ -37,7 +26,7 @@ Public Class MFConvTests
         Dim lines = IO.File.ReadAllLines(out)
         Assert.Contains("*EX_2D=6.271020", lines)
         Assert.Contains("*EX_MEASURE=Transmission", lines)
-        Dim t = Table(out)
+        Dim t = Ex3Rows(out)
         Assert.Equal(3, t.Length)
         For i = 0 To 2
             Assert.Equal(BraggEnergy(12398.52, D, Rows(i, 1)), t(i)(0), 6)
@@ -54,14 +43,14 @@ Public Class MFConvTests
                             f.RButFluo.Checked = True
                             f.CBEtoAConstant.SelectedIndex = 1
                         End Sub)
-        Dim t = Table(Path.Combine(dir, "s1.ex3"))
+        Dim t = Ex3Rows(Path.Combine(dir, "s1.ex3"))
         Assert.Equal(BraggEnergy(12398.1, D, Rows(1, 1)), t(1)(0), 6)
         Assert.Equal(Rows(1, 4) / Rows(1, 3), t(1)(1), 6)
         Convert({file}, Sub(f)
                             f.RButAngleCalc.Checked = True
                             f.CBoverwrite.Checked = True
                         End Sub)
-        t = Table(Path.Combine(dir, "s1.ex3"))
+        t = Ex3Rows(Path.Combine(dir, "s1.ex3"))
         Assert.Equal(BraggEnergy(12398.52, D, Rows(1, 0)), t(1)(0), 6)
         Assert.Equal(-Math.Log(Rows(1, 4) / Rows(1, 3)), t(1)(1), 6)
     End Sub
@@ -96,6 +85,6 @@ Public Class MFConvTests
         Next
         Dim f = Convert({WritePf(Path.Combine(dir, "s1.qd"), D, full)})
         Assert.Equal(Path.Combine(dir, "s1.ex3"), f.TbSaveFileNames.Text.Trim())
-        Assert.Equal(8912, Table(Path.Combine(dir, "s1.ex3")).Length)
+        Assert.Equal(8912, Ex3Rows(Path.Combine(dir, "s1.ex3")).Length)
     End Sub
 End Class
