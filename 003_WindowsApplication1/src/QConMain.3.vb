@@ -350,7 +350,7 @@ Partial Public Class QConMain
         FileClose()
 
         ' DataPoints is set only after the whole file has parsed. CalcEnergy and CalcMt loop up to
-        ' it, and CalcMt uses the Mode_Flg set from the header above.
+        ' it, and CalcMt uses the Flg_DetectionMode set from the header above.
         DataPoints = FileNum
         CalcEnergy()
         CalcMt()
@@ -504,7 +504,7 @@ Partial Public Class QConMain
     End Sub
 
     ''' <summary>
-    ''' Angle_Flg 0 uses the observed angle and 1 the calculated angle. Any other value only warns
+    ''' Flg_Angle 0 uses the observed angle and 1 the calculated angle. Any other value only warns
     ''' and leaves Energy as it was. Results are rounded to 8 decimals.
     ''' </summary>
     Private Sub CalcEnergy()
@@ -528,7 +528,7 @@ Partial Public Class QConMain
 
     ''' <summary>
     ''' Fluorescence gives Mt = It / I0, so It = 2000 and I0 = 100000 give 0.02. Transmission gives
-    ''' Mt = -ln(It / I0), so It = 36788 and I0 = 100000 give about 1.0. Any other Mode_Flg leaves
+    ''' Mt = -ln(It / I0), so It = 36788 and I0 = 100000 give about 1.0. Any other Flg_DetectionMode leaves
     ''' Mt as it was.
     ''' </summary>
     Private Sub CalcMt()
