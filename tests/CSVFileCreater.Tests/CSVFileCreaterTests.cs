@@ -66,25 +66,24 @@ public class CSVFileCreaterTests
         f.ButCreateFile.PerformClick();
     }
 
-    [Fact]
-    public void TwoScansMakeOneCsvTable()
-    {
-        var dir = NewFolder();
-        var t0 = new DateTime(2026, 3, 15, 10, 0, 0);
-        WriteEx3(dir, "s001.ex3", new[] { 8970.5, 8971.0 }, new[] { 0.25, 0.5 });
-        WriteEx3(dir, "s002.ex3", new[] { 8970.5, 8971.0 }, new[] { 0.75, 1.5 });
-        var f = Select(WriteQc(dir, "a.qc", ("s001.qd", t0), ("s002.qd", t0.AddSeconds(90))));
-        var output = Path.Combine(dir, "out.csv");
-        Create(f, output);
-        Assert.Equal(new[] { "E [eV]/Mt/Time [min],0,1.5,", "8970.5,0.25,0.75,", "8971,0.5,1.5," }, File.ReadAllLines(output));
-        Assert.Contains("1.5 min " + Path.Combine(dir, "s002.ex3") + " : Succeed", f.TbFileCreateLog.Text);
-        f.Close();
-    }
-
     static readonly DateTime T0 = new DateTime(2026, 3, 15, 10, 0, 0);
     static readonly double[] X = { 8970.5, 8971.0 };
 
     static string[] Lines(string file) => File.ReadAllLines(file);
+
+    [Fact]
+    public void TwoScansMakeOneCsvTable()
+    {
+        var dir = NewFolder();
+        WriteEx3(dir, "s001.ex3", X, new[] { 0.25, 0.5 });
+        WriteEx3(dir, "s002.ex3", X, new[] { 0.75, 1.5 });
+        var f = Select(WriteQc(dir, "a.qc", ("s001.qd", T0), ("s002.qd", T0.AddSeconds(90))));
+        var output = Path.Combine(dir, "out.csv");
+        Create(f, output);
+        Assert.Equal(new[] { "E [eV]/Mt/Time [min],0,1.5,", "8970.5,0.25,0.75,", "8971,0.5,1.5," }, Lines(output));
+        Assert.Contains("1.5 min " + Path.Combine(dir, "s002.ex3") + " : Succeed", f.TbFileCreateLog.Text);
+        f.Close();
+    }
 
     [Fact]
     public void LogsMissingFilesAndOtherAxes()
