@@ -456,7 +456,7 @@ Partial Public Class QConMain
                     NowX = System.Math.Round((PublicVariable.IntEnergy(i) - Min_Energy) * ScaleX)
                     NowY_I0 = System.Math.Round((Max_I0 - Int_I0_cps(i)) * ScaleY_I0 + 3.1)
                     ' The offset of 1 centres the 2 by 2 square on the coordinate.
-                    .DrawRectangle(PenInt_I0, PreX - 1, PreY_I0 - 1, 2, 2)
+                    .DrawRectangle(PenInt_I0, NowX - 1, NowY_I0 - 1, 2, 2)
                 End With
                 PreX = NowX
                 PreY_I0 = NowY_I0
@@ -502,7 +502,7 @@ Partial Public Class QConMain
             With PicGraph
                 NowX = System.Math.Round((PublicVariable.IntEnergy(i) - Min_Energy) * ScaleX)
                 NowY_Mt = System.Math.Round((Max_Mt - Int_Mt(i)) * ScaleY_Mt + 3.1)
-                .DrawRectangle(PenInt_Mt, PreX - 1, PreY_Mt - 1, 2, 2)
+                .DrawRectangle(PenInt_Mt, NowX - 1, NowY_Mt - 1, 2, 2)
             End With
             PreX = NowX
             PreY_Mt = NowY_Mt
