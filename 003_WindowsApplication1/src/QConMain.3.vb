@@ -24,7 +24,7 @@ Partial Public Class QConMain
         Else
             ' This instance of the application owns the mutex, so process normally.
 
-            PublicVariable.BL_User_Path = "C\Documents and Settings\All Users\Documents"
+            PublicVariable.BL_User_Path = "C:\Documents and Settings\All Users\Documents"
             Flg_Read = 1 ' Verify File Reading End 0:End, 1:No read or No read end
             Flg_FileRead = 0 ' Default : 1
 
@@ -231,11 +231,12 @@ Partial Public Class QConMain
 
         'goto line 2
         Inputdata = fileReader.ReadLine
-        While Len(Trim(Inputdata)) = 0
+        While Inputdata IsNot Nothing AndAlso Len(Trim(Inputdata)) = 0
             Inputdata = fileReader.ReadLine
         End While
         If Trim(Mid(Inputdata, 1, 7)) <> "9809" Then
             MessageBox.Show("Can not read the file", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            fileReader.Close()
             FileClose()
             Exit Sub
         End If
@@ -267,6 +268,12 @@ Partial Public Class QConMain
 
         Inputdata = fileReader.ReadLine
         Header_Mono = Trim(Mid(Inputdata, 8, 14))
+        If Not IsNumeric(Trim(Mid(Inputdata, 27, 10))) Then
+            MessageBox.Show("Illegal File Format", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            fileReader.Close()
+            FileClose()
+            Exit Sub
+        End If
         PublicVariable.BL_Dcryst = Trim(Mid(Inputdata, 27, 10))
         ' Header_2D is twice the crystal d spacing. With format "##.#####0" a spacing of 3.1356
         ' gives "6.271200".
@@ -294,19 +301,25 @@ Partial Public Class QConMain
         PF_Header_Line = 6
         ' Header lines from index 6 up to and including the "Offset" line are kept in PF_Header.
         ' PF_Header_Line ends as the number of header lines stored (indices 0 to PF_Header_Line -
-        ' 1).
+        ' 1). A file that ends before an "Offset" line or before the first data line is not read.
         Do
             PF_Header_Line = PF_Header_Line + 1
             Inputdata = fileReader.ReadLine
             PF_Header(PF_Header_Line - 1) = Inputdata
             'goto line 8
-        Loop Until Trim(Mid(Inputdata, 1, 10)) = "Offset"
+        Loop Until Inputdata Is Nothing OrElse Trim(Mid(Inputdata, 1, 10)) = "Offset"
 
         'goto line 10
         Inputdata = fileReader.ReadLine
-        While Len(Trim(Inputdata)) = 0
+        While Inputdata IsNot Nothing AndAlso Len(Trim(Inputdata)) = 0
             Inputdata = fileReader.ReadLine
         End While
+        If Inputdata Is Nothing Then
+            MessageBox.Show("Can not read the file", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            fileReader.Close()
+            FileClose()
+            Exit Sub
+        End If
 
 
         ' FileNum is reused here as the data-point counter.
@@ -375,26 +388,26 @@ Partial Public Class QConMain
         FileOpen(FileNum, name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 
 
-        Do
-            Inputdata = LineInput(FileNum)
-        Loop Until Len(Trim(Inputdata)) <> 0
-        If Trim(Inputdata) <> "[EX_DATA]" Then
-            MessageBox.Show("Can not read the file", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            FileClose()
-            Exit Sub
-        End If
-
-        Ex3_Header = Trim(Inputdata)
-        Do
-            Ex3_Header = Ex3_Header & Chr(13) & Chr(10)
-            Inputdata = Trim(LineInput(FileNum))
-            Ex3_Header = Ex3_Header & Inputdata
-        Loop Until Inputdata = "[EX_BEGIN]"
-
-
-        DataNum = 0
-        Inputdata = Trim(LineInput(FileNum))
         Try
+            Do
+                Inputdata = LineInput(FileNum)
+            Loop Until Len(Trim(Inputdata)) <> 0
+            If Trim(Inputdata) <> "[EX_DATA]" Then
+                MessageBox.Show("Can not read the file", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                FileClose()
+                Exit Sub
+            End If
+
+            Ex3_Header = Trim(Inputdata)
+            Do
+                Ex3_Header = Ex3_Header & Chr(13) & Chr(10)
+                Inputdata = Trim(LineInput(FileNum))
+                Ex3_Header = Ex3_Header & Inputdata
+            Loop Until Inputdata = "[EX_BEGIN]"
+
+
+            DataNum = 0
+            Inputdata = Trim(LineInput(FileNum))
             Do
                 If Len(Inputdata) <> 0 Then
                     SpaceP = 1
@@ -449,6 +462,7 @@ Partial Public Class QConMain
             FileNum = FreeFile()
             FileOpen(FileNum, name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         Catch ex As Exception
+            MessageBox.Show("Can not read the file", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
             FileClose()
             Exit Sub
         End Try

@@ -68,7 +68,12 @@ Partial Public Class QConMain
         End If
         ' Y is inverted so larger values are higher. Max_Mt maps to y = 3.1 and rounds to 3.
         ' Min_Mt maps to 3.1 + 302.25 = 305.35 and rounds to 305, inside the 310-pixel height.
-        ScaleY_Mt = (302.25 * W_scaleH) / (Max_Mt - Min_Mt)
+        ' When every Mt is equal, a small fixed divisor puts all points at y = 3.
+        If Max_Mt = Min_Mt Then
+            ScaleY_Mt = (302.25 * W_scaleH) / 0.001
+        Else
+            ScaleY_Mt = (302.25 * W_scaleH) / (Max_Mt - Min_Mt)
+        End If
 
         ' グラフタイトル
         LblLowE.Text = CStr(Math.Round(Min_Energy, 1))    '  下限エネルギー値項目表示
@@ -205,7 +210,11 @@ Partial Public Class QConMain
             ScaleX = (389 * PicWidth) / (Max_Energy - Min_Energy)
         End If
 
-        ScaleY_Mt = (302.25 * PicHeight) / (Max_Mt - Min_Mt)
+        If Max_Mt = Min_Mt Then
+            ScaleY_Mt = (302.25 * PicHeight) / 0.001
+        Else
+            ScaleY_Mt = (302.25 * PicHeight) / (Max_Mt - Min_Mt)
+        End If
 
         ' グラフタイトル
         LblLowE.Text = CStr(Math.Round(Min_Energy, 1))    '  下限エネルギー値項目表示
@@ -382,7 +391,11 @@ Partial Public Class QConMain
             ScaleX = (389 * PicWidth) / (Max_Energy - Min_Energy)
         End If
 
-        ScaleY_Mt = (302.25 * PicHeight) / (Max_Mt - Min_Mt)
+        If Max_Mt = Min_Mt Then
+            ScaleY_Mt = (302.25 * PicHeight) / 0.001
+        Else
+            ScaleY_Mt = (302.25 * PicHeight) / (Max_Mt - Min_Mt)
+        End If
 
         ' グラフタイトル
         LblLowE.Text = CStr(Math.Round(Min_Energy, 1))    '  下限エネルギー値項目表示

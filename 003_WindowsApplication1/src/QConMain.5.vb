@@ -191,9 +191,9 @@ Partial Public Class QConMain
                         (DataX(i - 12) + DataX(i + 12)) + -138 * (DataX(i - 11) +
                         DataX(i + 11)) + -33 * (DataX(i - 10) + DataX(i + 10)) + 62 * (DataX(i - 9) +
                         DataX(i + 9)) + 147 * (DataX(i - 8) + DataX(i + 8)) + 222 * (DataX(i - 7) +
-                        DataX(i + 7)) + 287 * (DataX(i - 6) + DataX(i + 6)) + 343 * (DataX(i - 5) +
+                        DataX(i + 7)) + 287 * (DataX(i - 6) + DataX(i + 6)) + 342 * (DataX(i - 5) +
                         DataX(i + 5)) + 387 * (DataX(i - 4) + DataX(i + 4)) + 422 * (DataX(i - 3) +
-                        DataX(i + 3)) + 447 * (DataX(i - 2) + DataX(i + 2)) + 462 * (DataX(i - 1) + DataX(i + 1)) + 467 * DataX(i)) / 5177
+                        DataX(i + 3)) + 447 * (DataX(i - 2) + DataX(i + 2)) + 462 * (DataX(i - 1) + DataX(i + 1)) + 467 * DataX(i)) / 5175
                     Next i
                     For i = 0 To DataPoints - 1
                         DataX(i) = Mt_Smooth_Cal(i)
@@ -377,9 +377,9 @@ Partial Public Class QConMain
                         I0_cps_Smooth_Cal(i) = (-253 *
                         (DataX(i - 12) + DataX(i + 12)) + -138 * (DataX(i - 11) + DataX(i + 11)) + -33 * (DataX(i - 10) + DataX(i + 10)) + 62 * (DataX(i - 9) +
                         DataX(i + 9)) + 147 * (DataX(i - 8) + DataX(i + 8)) + 222 * (DataX(i - 7) +
-                        DataX(i + 7)) + 287 * (DataX(i - 6) + DataX(i + 6)) + 343 * (DataX(i - 5) +
+                        DataX(i + 7)) + 287 * (DataX(i - 6) + DataX(i + 6)) + 342 * (DataX(i - 5) +
                         DataX(i + 5)) + 387 * (DataX(i - 4) + DataX(i + 4)) + 422 * (DataX(i - 3) +
-                        DataX(i + 3)) + 447 * (DataX(i - 2) + DataX(i + 2)) + 462 * (DataX(i - 1) + DataX(i + 1)) + 467 * DataX(i)) / 5177
+                        DataX(i + 3)) + 447 * (DataX(i - 2) + DataX(i + 2)) + 462 * (DataX(i - 1) + DataX(i + 1)) + 467 * DataX(i)) / 5175
                     Next i
                     For i = 0 To DataPoints - 1
                         DataX(i) = I0_cps_Smooth_Cal(i)

@@ -366,8 +366,8 @@ Partial Public Class QConMain
         End Try
 
         LOOPC = 0
-        TempStr = Trim(LineInput(FileNum))
         Try
+            TempStr = Trim(LineInput(FileNum))
             Do      ' read data
                 If Len(TempStr) Then    ' filter blank line
                     bb = 1                  ' bb: index for tempst
@@ -401,14 +401,14 @@ Partial Public Class QConMain
             Exit Sub
         End Try
         ' Only the end points are tested, and the grid is assumed to be ascending. It is rejected
-        ' when it starts at or above MaxEnergy() or ends at or below MinEnergy(), so a grid that
-        ' only partly overlaps the data is accepted.
+        ' when it holds no point, starts at or above MaxEnergy() or ends at or below MinEnergy(),
+        ' so a grid that only partly overlaps the data is accepted.
         If PublicVariable.IntEnergy(0) >= MaxEnergy() Then
             MessageBox.Show("Input Energy step is out of Range", String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             FileClose()
             Exit Sub
         End If
-        If PublicVariable.IntEnergy(aa - 1) <= MinEnergy() Then
+        If aa = 0 OrElse PublicVariable.IntEnergy(aa - 1) <= MinEnergy() Then
             MessageBox.Show("Input Energy step is out of Range", String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             FileClose()
             Exit Sub
@@ -433,6 +433,7 @@ Partial Public Class QConMain
             FileNum = FreeFile()        'set fileindex
             FileOpen(FileNum, FName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)  'open file
         Catch ex As Exception
+            MessageBox.Show("Can not Read the File", "Read File Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             FileClose()
             Exit Sub
         End Try
@@ -480,7 +481,7 @@ Partial Public Class QConMain
             FileClose()
             Exit Sub
         End If
-        If PublicVariable.IntEnergy(aa - 1) <= MinEnergy() Then
+        If aa = 0 OrElse PublicVariable.IntEnergy(aa - 1) <= MinEnergy() Then
             MessageBox.Show("Input Energy step is out of Range", String.Empty, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             fread.Close()
             FileClose()

@@ -111,35 +111,49 @@ Partial Public Class QConMain
                         Int_I0_cps(IntP) = Int_I0_cps_Raw(PrP)
                     End If
                 Case Start_Point + 1
-                    ' Line through points PrP and PrP+1, written as slope*E + intercept. For (1,
+                    ' Line through points PrP-1 and PrP, written as slope*E + intercept. For (1,
                     ' 2) and (3, 6) the slope is 2 and the intercept is (2*3 - 6*1)/2 = 0, so E =
                     ' 2 gives 4.
-                    Int_Mt(IntP) = ((Int_Mt_raw(PrP + 1) - Int_Mt_raw(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))) * PublicVariable.IntEnergy(IntP) _
-                         + (Int_Mt_raw(PrP) * Energy(PrP + 1) - Int_Mt_raw(PrP + 1) * Energy(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))
+                    Int_Mt(IntP) = ((Int_Mt_raw(PrP) - Int_Mt_raw(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
+                         + (Int_Mt_raw(PrP - 1) * Energy(PrP) - Int_Mt_raw(PrP) * Energy(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))
                     If Flg_FileFormat = 0 Then              'Interpolated I0
-                        Int_I0_cps(IntP) = ((Int_I0_cps_Raw(PrP + 1) - Int_I0_cps_Raw(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))) * PublicVariable.IntEnergy(IntP) _
-                         + (Int_I0_cps_Raw(PrP) * Energy(PrP + 1) - Int_I0_cps_Raw(PrP + 1) * Energy(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))
+                        Int_I0_cps(IntP) = ((Int_I0_cps_Raw(PrP) - Int_I0_cps_Raw(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
+                         + (Int_I0_cps_Raw(PrP - 1) * Energy(PrP) - Int_I0_cps_Raw(PrP) * Energy(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))
                     End If
                 Case End_point - 1
-                    Int_Mt(IntP) = ((Int_Mt_raw(PrP + 1) - Int_Mt_raw(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))) * PublicVariable.IntEnergy(IntP) _
-                         + (Int_Mt_raw(PrP) * Energy(PrP + 1) - Int_Mt_raw(PrP + 1) * Energy(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))
+                    Int_Mt(IntP) = ((Int_Mt_raw(PrP) - Int_Mt_raw(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
+                         + (Int_Mt_raw(PrP - 1) * Energy(PrP) - Int_Mt_raw(PrP) * Energy(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))
                     If Flg_FileFormat = 0 Then              'Interpolated I0
-                        Int_I0_cps(IntP) = ((Int_I0_cps_Raw(PrP + 1) - Int_I0_cps_Raw(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))) * PublicVariable.IntEnergy(IntP) _
-                         + (Int_I0_cps_Raw(PrP) * Energy(PrP + 1) - Int_I0_cps_Raw(PrP + 1) * Energy(PrP)) _
-                         / (Energy(PrP + 1) - Energy(PrP))
+                        Int_I0_cps(IntP) = ((Int_I0_cps_Raw(PrP) - Int_I0_cps_Raw(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
+                         + (Int_I0_cps_Raw(PrP - 1) * Energy(PrP) - Int_I0_cps_Raw(PrP) * Energy(PrP - 1)) _
+                         / (Energy(PrP) - Energy(PrP - 1))
                     End If
-                ' Targets past the last step take the End_point value unchanged.
+                ' Targets at or past the End_point energy take its value unchanged. Those below
+                ' it lie between PrP-1 and PrP and get the line through these two points.
                 Case End_point
-                    Int_Mt(IntP) = Int_Mt_raw(PrP)          'Interpolated Absorption
-                    If Flg_FileFormat = 0 Then              'Interpolated I0
-                        Int_I0_cps(IntP) = Int_I0_cps_Raw(PrP)
+                    If PublicVariable.IntEnergy(IntP) < Energy(PrP) Then
+                        Int_Mt(IntP) = ((Int_Mt_raw(PrP) - Int_Mt_raw(PrP - 1)) _
+                             / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
+                             + (Int_Mt_raw(PrP - 1) * Energy(PrP) - Int_Mt_raw(PrP) * Energy(PrP - 1)) _
+                             / (Energy(PrP) - Energy(PrP - 1))
+                        If Flg_FileFormat = 0 Then              'Interpolated I0
+                            Int_I0_cps(IntP) = ((Int_I0_cps_Raw(PrP) - Int_I0_cps_Raw(PrP - 1)) _
+                             / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
+                             + (Int_I0_cps_Raw(PrP - 1) * Energy(PrP) - Int_I0_cps_Raw(PrP) * Energy(PrP - 1)) _
+                             / (Energy(PrP) - Energy(PrP - 1))
+                        End If
+                    Else
+                        Int_Mt(IntP) = Int_Mt_raw(PrP)          'Interpolated Absorption
+                        If Flg_FileFormat = 0 Then              'Interpolated I0
+                            Int_I0_cps(IntP) = Int_I0_cps_Raw(PrP)
+                        End If
                     End If
                 Case Start_Point + 2
                     Call NewtonIntp(PrP - 2, PrP + 1, IntP, Flg_RawData)

@@ -285,12 +285,12 @@ Partial Public Class MDSmooth
                                                 (147 * (Sub_X(i - 8) + Sub_X(i + 8))) + _
                                                 (222 * (Sub_X(i - 7) + Sub_X(i + 7))) + _
                                                 (287 * (Sub_X(i - 6) + Sub_X(i + 6))) + _
-                                                (343 * (Sub_X(i - 5) + Sub_X(i + 5))) + _
+                                                (342 * (Sub_X(i - 5) + Sub_X(i + 5))) + _
                                                 (387 * (Sub_X(i - 4) + Sub_X(i + 4))) + _
                                                 (422 * (Sub_X(i - 3) + Sub_X(i + 3))) + _
                                                 (447 * (Sub_X(i - 2) + Sub_X(i + 2))) + _
                                                 (462 * (Sub_X(i - 1) + Sub_X(i + 1))) + _
-                                                (467 * Sub_X(i))) / 5177)
+                                                (467 * Sub_X(i))) / 5175)
                     Next
 
                     For i = 0 To DataPoints - 1

@@ -111,6 +111,11 @@ Public Class QConMainTests
         For i = 0 To 2
             Assert.Equal(1 + 0.0001 * (PublicVariable.IntEnergy(i) - 7000) ^ 2, intMt(i), 6)
         Next
+        ' In the first and the last two intervals a target gets the line through the points around it.
+        IO.File.WriteAllLines(Path.Combine(dir, "e.mt"), {"7005.00000000   1.0", "7165.00000000   1.0", "7175.00000000   1.0"})
+        CallPrivate(f, "ReadEnergyIntMtFile", Path.Combine(dir, "e.mt"))
+        f.ButInterpolation.PerformClick()
+        Assert.Equal({1.005, 3.725, 4.065}, Arr(f, "Int_Mt").Take(3).Select(Function(v) Math.Round(v, 9)))
         f.Close()
     End Sub
 End Class
