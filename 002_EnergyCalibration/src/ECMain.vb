@@ -192,8 +192,9 @@ Public Class ECMain
         LblSmoothing.Visible = True
         ProgBar.Visible = True
         ProgBar.Minimum = 0
-        ' The bar runs from 0 to NumFiles - 1, which matches the last value of ii.
-        ProgBar.Maximum = NumFiles - 1
+        ' The bar runs from 0 to NumFiles - 1, which matches the last value of ii, or stays at 0
+        ' when no file is listed.
+        ProgBar.Maximum = Math.Max(NumFiles - 1, 0)
         ProgBar.Value = 0
         For ii = 0 To NumFiles - 1
 
@@ -293,6 +294,7 @@ Public Class ECMain
             Header = Header + (Trim(Line))
 
             If SR.Peek < 0 Then
+                SR.Close()
                 FileClose()
                 Exit Sub
             End If
@@ -342,10 +344,12 @@ Public Class ECMain
                 If Line = ("[EX_END]") Then Exit While
             End While
         Catch ex As Exception
+            SR.Close()
             FileClose()
             Exit Sub
         End Try
 
+        SR.Close()
         FileClose()
         ' DataPoints is the number of non-blank lines between the markers.
         DataPoints = i
@@ -375,7 +379,11 @@ Public Class ECMain
 
         FNum = FreeFile()
 
-        FileOpen(FNum, SaveName, OpenMode.Output)
+        Try
+            FileOpen(FNum, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         ' Print writes the header without a line end, and PrintLine ends it. The header's last
         ' line is "[EX_BEGIN]", so the data starts right after it, as ReadData expects.
@@ -423,8 +431,8 @@ Public Class ECMain
         'Save the file name in a new folder
 
         fname = Mid(fname, 1, Len(fname) - 4) + "_" + Trim(Identifier) + ".ex3"
-        ' SaveFilePath is set only by the folder browser at 460; the text in TbSaveFolder is not
-        ' read here.
+        ' SaveFilePath is set by the folder browser, or to the shown folder when the same-folder box
+        ' is unchecked; text typed into TbSaveFolder later is not read here.
         SaveName = SaveFilePath & ("\") & fname
 
         If Flg_OverWrite = 0 Then
@@ -437,7 +445,11 @@ Public Class ECMain
 
         FNum = FreeFile()
 
-        FileOpen(FNum, SaveName, OpenMode.Output)
+        Try
+            FileOpen(FNum, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
         Print(FNum, Header)
         PrintLine(FNum)
         For i = 0 To Points - 1
@@ -486,6 +498,7 @@ Public Class ECMain
                     End If
                     TbSaveFolder.Text = Trim(Cur_Path_Param)
                 End If
+                SaveFilePath = Trim(TbSaveFolder.Text)
         End Select
 
     End Sub

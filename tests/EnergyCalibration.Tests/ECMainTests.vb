@@ -9,7 +9,7 @@ Public Class ECMainTests
     End Function
 
     ' The form as the program shows it, with the files a dialog would have picked.
-    Private Shared Function Calibrate(files As String(), shift As String, Optional overwrite As Boolean = False, Optional saveFolder As String = Nothing) As ECMain
+    Private Shared Function Calibrate(files As String(), shift As String, Optional overwrite As Boolean = False, Optional saveFolder As String = Nothing, Optional shownFolder As String = Nothing) As ECMain
         Dim f As New ECMain()
         f.Show()
         Dim names = CType(GetField(f, "ReadFileName"), String())
@@ -20,6 +20,10 @@ Public Class ECMainTests
         If saveFolder IsNot Nothing Then
             f.CBSaveSameFolder.Checked = False
             SetField(f, "SaveFilePath", saveFolder)
+        End If
+        If shownFolder IsNot Nothing Then
+            SetField(f, "Cur_Path_Param", shownFolder)
+            f.CBSaveSameFolder.Checked = False
         End If
         f.ButEnergyCalibration.PerformClick()
         Return f
@@ -53,5 +57,15 @@ Public Class ECMainTests
         Assert.Equal(8972.5, Numbers(IO.File.ReadAllLines(Path.Combine(dir, "s1_c.ex3"))(3))(0))
         Calibrate({s1}, "-0.5", saveFolder:=other)
         Assert.Equal(8970.0, Numbers(IO.File.ReadAllLines(Path.Combine(other, "s1_c.ex3"))(3))(0))
+        ' Unchecked with no folder browsed, the files go to the folder the box shows.
+        Dim shown = NewFolder()
+        Calibrate({s1}, "1", shownFolder:=shown)
+        Assert.Equal(8971.5, Numbers(IO.File.ReadAllLines(Path.Combine(shown, "s1_c.ex3"))(3))(0))
+        ' A run with no file, and a target that can't be written, end with the controls back on.
+        Assert.True(Calibrate({}, "1").ButSelectFiles.Enabled)
+        Directory.CreateDirectory(Path.Combine(dir, "s2_c.ex3"))
+        Dim blocked = Calibrate({WriteEx3(dir, "s2.ex3")}, "1", overwrite:=True)
+        Assert.Equal("Can Not Save a File", blocked.TbSaveFileNames.Text.Trim())
+        Assert.True(blocked.ButEnergyCalibration.Enabled)
     End Sub
 End Class
