@@ -78,7 +78,7 @@ Public Class MFConv
 
         End If
 
-        Default_Path = "C\Documents and Settings\All Users\Documents"
+        Default_Path = "C:\Documents and Settings\All Users\Documents"
         ' Setting the index fires CBEtoAConstant_Click, the only place EAfactor is assigned. Until
         ' it runs EAfactor is 0 and every energy would come out 0.
         CBEtoAConstant.SelectedIndex = 0    'selects "12398.52[eV s]" for EtoA Constant
@@ -91,7 +91,7 @@ Public Class MFConv
 
         ' Set directly because RButAngleObs, not RButAngleCalc, starts checked in the designer, so
         ' no CheckedChanged event sets this flag.
-        Flg_Angle = 0                       'selects "Angle(calc)" for Angle data
+        Flg_Angle = 0                       'selects "Angle(obs)" for Angle data
         Flg_Mode = 0                        'selects "Transmission" for Detection Mode
         CBoverwrite.Checked = False         'set Checkbox for ”Over Write” to off-check.
         ' The box is already unchecked from the designer, so the line above raises no
@@ -354,9 +354,9 @@ Public Class MFConv
 
         ProgBar.Visible = True
         ProgBar.Minimum = 0
-        ' With a single file, Minimum and Maximum are both 0. The loop sets Value to at most
-        ' NumFiles - 1, which never passes Maximum.
-        ProgBar.Maximum = NumFiles - 1
+        ' With a single file, or none, Minimum and Maximum are both 0. The loop sets Value to at
+        ' most NumFiles - 1, which never passes Maximum.
+        ProgBar.Maximum = Math.Max(NumFiles - 1, 0)
         ProgBar.Value = 0
 
         ' Exactly one line is appended for each input file, whether it succeeds or not, so row n
@@ -551,7 +551,7 @@ Public Class MFConv
             'Data table is begun from "Offset" on line.
             Do
                 buf = stm.ReadLine()
-            Loop While Trim(Mid(buf, 1, 10)) <> "Offset"
+            Loop While buf IsNot Nothing AndAlso Trim(Mid(buf, 1, 10)) <> "Offset"
 
         Catch ex As Exception
             stm.Close()
@@ -589,10 +589,10 @@ Public Class MFConv
                     'Reading of Angle should be corrected by GonioAngle
                     Select Case Flg_Angle
 
-                        Case 0          'Angle(calc)
+                        Case 0          'Angle(obs)
                             Angle(i) = CDbl(Trim(Mid(buf, 11, 10)))
 
-                        Case 1          'Angle(obs)
+                        Case 1          'Angle(calc)
                             Angle(i) = CDbl(Trim(Mid(buf, 1, 10)))
 
                         Case Else
@@ -778,7 +778,11 @@ Public Class MFConv
         ex3_Line = Ex3_Header
 
         FileNumber = FreeFile()
-        FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Try
+            FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         'files up to "[ex_begin]"
         Print(FileNumber, ex3_Line)
@@ -854,7 +858,11 @@ Public Class MFConv
         End If
 
         FileNumber = FreeFile()
-        FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Try
+            FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         'Write Absorption values
         For i = 0 To Points - 1
@@ -935,8 +943,8 @@ Public Class MFConv
 
         End Select
 
-        ' SaveFilePath is set only in ButSaveFolder_Click; text typed into TbSaveFolder is never
-        ' read back.
+        ' SaveFilePath is set in ButSaveFolder_Click, or to the shown folder when the same-folder
+        ' box is unchecked; text typed into TbSaveFolder later is never read back.
         SaveName = SaveFilePath + "\" + Ex3FileName
 
         If Flg_OverWrite = 0 Then
@@ -951,7 +959,11 @@ Public Class MFConv
         ex3_Line = Ex3_Header
 
         FileNumber = FreeFile()
-        FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Try
+            FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         'files up to "[ex_begin]"
         Print(FileNumber, ex3_Line)
@@ -1045,7 +1057,11 @@ Public Class MFConv
         End If
 
         FileNumber = FreeFile()
-        FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Try
+            FileOpen(FileNumber, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         'Write Absorption values
         For i = 0 To Points - 1
@@ -1208,7 +1224,7 @@ Public Class MFConv
 #Region " To select Folder to Save the Conberetd Data  "
 
     ''' <summary>
-    ''' Unchecked sends output to SaveFilePath; the text box is prefilled for display only.
+    ''' Unchecked sends output to SaveFilePath, which starts as the folder the text box shows.
     ''' </summary>
     Private Sub CBSaveSameFolder_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBSaveSameFolder.CheckedChanged
         Select Case CBSaveSameFolder.Checked
@@ -1226,6 +1242,7 @@ Public Class MFConv
                     End If
                     TbSaveFolder.Text = Trim(Cur_Path_Param)
                 End If
+                SaveFilePath = Trim(TbSaveFolder.Text)
 
             Case True
                 'Action when checked

@@ -74,6 +74,20 @@ Public Class MFConvTests
             Assert.Equal(3, lines.Length)
             Assert.Equal(-Math.Log(Rows(0, 4) / Rows(0, 3)), Numbers(lines(0))(1), 6)
         Next
+        ' Unchecked with no folder browsed, the files go to the folder the box shows.
+        Dim shown = NewFolder()
+        Convert({files(0)}, Sub(f)
+                                SetField(f, "Cur_Path_Param", shown)
+                                f.CBSaveSameFolder.Checked = False
+                            End Sub)
+        Assert.True(IO.File.Exists(Path.Combine(shown, "s1.ex3")))
+        ' A file with no "Offset" line, a target that can't be written, and a run with no file.
+        Dim noTable = Path.Combine(dir, "s3.qd")
+        IO.File.WriteAllLines(noTable, IO.File.ReadAllLines(files(0)).Take(6))
+        Directory.CreateDirectory(Path.Combine(dir, "s4.ex3"))
+        Dim f2 = Convert({noTable, WritePf(Path.Combine(dir, "s4.qd"), D, Rows)})
+        Assert.Equal({"File Convert Error(Can not Read File)", "Can Not Save a File"}, f2.TbSaveFileNames.Text.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+        Assert.True(Convert({}).ButSelectFiles.Enabled)
     End Sub
 
     <Fact>
