@@ -384,6 +384,14 @@ Partial Public Class MulEIntp
                 If fld.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Index = NumFiles
                     For Each file In fld.FileNames
+                        If Index = 1000 Then
+                            MessageBox.Show(
+                   "Can not Convert more than 1000 files at once",
+                                             "Too many files",
+                                             Windows.Forms.MessageBoxButtons.OK,
+                                             Windows.Forms.MessageBoxIcon.Information)
+                            Exit For
+                        End If
                         If Strings.Right(Trim(file), 4) = ".ex3" Then
                         ElseIf Strings.Right(Trim(file), 4) = ".rex" Then
                         ElseIf Strings.Right(Trim(file), 5) = ".intp" Then
@@ -398,14 +406,6 @@ Partial Public Class MulEIntp
                             ReadFileName(Index) = Trim(file)
                             Flg_qdFile(Index) = 1
                             Index = Index + 1
-                        End If
-                        If Index = 1000 Then
-                            MessageBox.Show(
-                   "Can not Convert more than 1000 files at once",
-                                             "Too many files",
-                                             Windows.Forms.MessageBoxButtons.OK,
-                                             Windows.Forms.MessageBoxIcon.Information)
-                            Exit For
                         End If
                     Next file
                     NumFiles = Index
@@ -435,10 +435,6 @@ Partial Public Class MulEIntp
                 If fld.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Index = NumFiles
                     For Each file In fld.FileNames
-                        If Strings.Right(file, 4) = ".ex3" Then
-                            ReadFileName(Index) = file
-                            Index = Index + 1
-                        End If
                         If Index = 1000 Then
                             MessageBox.Show(
                           "Can not Convert more than 1000 files at once",
@@ -446,6 +442,10 @@ Partial Public Class MulEIntp
                                  Windows.Forms.MessageBoxButtons.OK,
                                  Windows.Forms.MessageBoxIcon.Information)
                             Exit For
+                        End If
+                        If Strings.Right(file, 4) = ".ex3" Then
+                            ReadFileName(Index) = file
+                            Index = Index + 1
                         End If
                     Next file
                     NumFiles = Index
@@ -474,10 +474,6 @@ Partial Public Class MulEIntp
                 If fld.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     Index = NumFiles
                     For Each file In fld.FileNames
-                        If Strings.Right(file, 3) = ".mt" Then
-                            ReadFileName(Index) = file
-                            Index = Index + 1
-                        End If
                         If Index = 1000 Then
                             MessageBox.Show(
                                 "Can not Convert more than 1000 files at once",
@@ -485,6 +481,10 @@ Partial Public Class MulEIntp
                                 Windows.Forms.MessageBoxButtons.OK,
                                 Windows.Forms.MessageBoxIcon.Information)
                             Exit For
+                        End If
+                        If Strings.Right(file, 3) = ".mt" Then
+                            ReadFileName(Index) = file
+                            Index = Index + 1
                         End If
                     Next file
                     NumFiles = Index
@@ -737,7 +737,7 @@ Partial Public Class MulEIntp
         End If
         If Flg_IntFileRead = 1 Then
             MessageBox.Show("read/set Energy for interpolation", "",
-                         Windows.Forms.MessageBoxButtons.AbortRetryIgnore,
+                         Windows.Forms.MessageBoxButtons.OK,
                          Windows.Forms.MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -753,8 +753,8 @@ Partial Public Class MulEIntp
         CBoverwrite.Enabled = False
         ProgBar.Visible = True
         ProgBar.Minimum = 0
-        ' With one file Maximum is 0; Value then steps through 0 to NumFiles-1.
-        ProgBar.Maximum = NumFiles - 1
+        ' With one file, or none, Maximum is 0; Value then steps through 0 to NumFiles-1.
+        ProgBar.Maximum = Math.Max(NumFiles - 1, 0)
         ProgBar.Value = 0
         LblInterpolation.Text =
            "Now Interpolating " & Trim(NumFiles) & " files... Please wait"
@@ -1562,7 +1562,11 @@ Partial Public Class MulEIntp
                     End If
                 End If
                 FunitOutp = FreeFile()
-                FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
+                Try
+                    FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
+                Catch ex As Exception
+                    Exit Sub
+                End Try
                 For Index = 0 To 3
                     PrintLine(FunitOutp, PF_Header(Index))
                 Next Index
@@ -1650,7 +1654,11 @@ Partial Public Class MulEIntp
             End If
         End If
         FunitOutp = FreeFile()
-        FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'Open  for output
+        Try
+            FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'Open  for output
+        Catch ex As Exception
+            Exit Sub
+        End Try
         ' Ex3_Header ends with "[EX_BEGIN]" and no newline, so Print followed by an empty
         ' PrintLine closes that line.
         Print(FunitOutp, Ex3_Header)
@@ -1721,7 +1729,11 @@ Partial Public Class MulEIntp
             End If
         End If
         FunitOutp = FreeFile()
-        FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'Open  for output
+        Try
+            FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'Open  for output
+        Catch ex As Exception
+            Exit Sub
+        End Try
         For Index = 0 To Points - 1                               'ver.601 from 0
             PrintLine(FunitOutp,
                       Format(IntEnergy(Index), "######.00000000"),
@@ -1732,7 +1744,7 @@ Partial Public Class MulEIntp
     End Sub
     ''' <summary>
     ''' Writes to SaveFilePath using only the file name after the last backslash. A path with no
-    ''' backslash writes nothing and leaves Flg_SaveData at 1.
+    ''' backslash, or no folder picked, writes nothing and leaves Flg_SaveData at 1.
     ''' </summary>
     Private Sub SavePfFormattoOtherFolder(ByVal name As String, Points As Integer,
                                           ByVal Flg As Integer, ByRef SaveName As String)
@@ -1776,6 +1788,7 @@ Partial Public Class MulEIntp
                         Next IndexBuf
                 End Select
                 ' The naming rules match SavePfFormat, applied to the bare file name.
+                If Len(SaveFilePath) = 0 Then Exit Sub
                 SaveName = SaveFilePath & "\" & FoldName
                 If Flg_OverWrite = 0 Then
                     If System.IO.File.Exists(SaveName) = True Then
@@ -1785,7 +1798,11 @@ Partial Public Class MulEIntp
                     End If
                 End If
                 FunitOutp = FreeFile()
-                FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'open file
+                Try
+                    FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'open file
+                Catch ex As Exception
+                    Exit Sub
+                End Try
                 For Index = 0 To 3
                     PrintLine(FunitOutp, PF_Header(Index))
                 Next Index
@@ -1873,6 +1890,7 @@ Partial Public Class MulEIntp
                 Exit Sub
         End Select
         'SaveFileName
+        If Len(SaveFilePath) = 0 Then Exit Sub
         SaveName = SaveFilePath & "\" & FoldName
         'ExportData
         If Flg_OverWrite = 0 Then
@@ -1883,7 +1901,11 @@ Partial Public Class MulEIntp
             End If
         End If
         FunitOutp = FreeFile()
-        FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'open file
+        Try
+            FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'open file
+        Catch ex As Exception
+            Exit Sub
+        End Try
         Print(FunitOutp, Ex3_Header)
         PrintLine(FunitOutp)
         For Index = 0 To Points - 1                              'ver.601 from 0
@@ -1947,6 +1969,7 @@ Partial Public Class MulEIntp
                 FoldName = Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".mt"
         End Select
         'Set name
+        If Len(SaveFilePath) = 0 Then Exit Sub
         SaveName = SaveFilePath & "\" & FoldName
         If Flg_OverWrite = 0 Then
             If System.IO.File.Exists(SaveName) = True Then
@@ -1956,7 +1979,11 @@ Partial Public Class MulEIntp
             End If
         End If
         FunitOutp = FreeFile()
-        FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'open file
+        Try
+            FileOpen(FunitOutp, SaveName, OpenMode.Output, OpenAccess.Default, OpenShare.Default)      'open file
+        Catch ex As Exception
+            Exit Sub
+        End Try
         For Index = 0 To Points - 1                               'ver.601 from 0
             PrintLine(FunitOutp,
                       Format(IntEnergy(Index), "######.00000000"),
@@ -1985,7 +2012,8 @@ Partial Public Class MulEIntp
                 TbSaveFolder.Enabled = True
                 ButSaveFolder.Enabled = True
                 ' Only ButSaveFolder_Click sets SaveFilePath, which the other-folder save routines
-                ' use. The text filled in here does not set the target.
+                ' use. The text filled in here does not set the target, and with no folder picked
+                ' those routines save nothing.
                 If TbSaveFolder.TextLength = 0 Then
                     If Cur_Path_Param = "" Then Cur_Path_Param = Default_Path
                     TbSaveFolder.Text = Trim(Cur_Path_Param)

@@ -162,5 +162,12 @@ Public Class MulEIntpTests
                                                SetField(m, "SaveFilePath", other)
                                            End Sub)
         Assert.Equal(2, Ex3Rows(Path.Combine(other, "s1_intp.ex3")).Length)
+        ' Another folder with none picked, a target that can't be written, and a run with no file.
+        Assert.Equal("Can Not Save a File", Interpolate(1, 1, {file}, Sub(m) SetField(m, "Flg_SaveFolder", 1)).TbSaveFileNames.Text.Trim())
+        Directory.CreateDirectory(Path.Combine(dir, "s2_intp.ex3"))
+        Dim blocked = Interpolate(1, 1, {WriteSpectrum(Path.Combine(dir, "s2.ex3"))})
+        Assert.Equal("Can Not Save a File", blocked.TbSaveFileNames.Text.Trim())
+        Assert.True(blocked.ButSelectFiles.Enabled)
+        Assert.True(Interpolate(1, 1, {}).ButSelectFiles.Enabled)
     End Sub
 End Class
