@@ -298,6 +298,10 @@ Partial Public Class MDSmooth
                     '
                     nn = NumFiles
                     For Each FilePath As String In fd.FileNames
+                        If nn = 1000 Then
+                            MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit For
+                        End If
                         File_Name = FilePath
                         If Strings.Right(Trim(File_Name), 4) = ".ex3" Then
                             nn = nn
@@ -315,10 +319,6 @@ Partial Public Class MDSmooth
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 0 : nn = nn + 1
                         Else
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 1 : nn = nn + 1
-                        End If
-                        If nn = 1000 Then
-                            MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit For
                         End If
                     Next
                     NumFiles = nn
@@ -343,13 +343,13 @@ Partial Public Class MDSmooth
                     '
                     nn = NumFiles
                     For Each FilePath As String In fd.FileNames
-                        File_Name = FilePath
-                        If Strings.Right(File_Name, 4) = ".ex3" Then
-                            ReadFileName(nn) = File_Name : nn = nn + 1
-                        End If
                         If nn = 1000 Then
                             MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit For
+                        End If
+                        File_Name = FilePath
+                        If Strings.Right(File_Name, 4) = ".ex3" Then
+                            ReadFileName(nn) = File_Name : nn = nn + 1
                         End If
                     Next
                     NumFiles = nn
@@ -373,13 +373,13 @@ Partial Public Class MDSmooth
                     '
                     nn = NumFiles
                     For Each FilePath As String In fd.FileNames
-                        File_Name = FilePath
-                        If Strings.Right(File_Name, 3) = ".mt" Then
-                            ReadFileName(nn) = File_Name : nn = nn + 1
-                        End If
                         If nn = 1000 Then
                             MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit For
+                        End If
+                        File_Name = FilePath
+                        If Strings.Right(File_Name, 3) = ".mt" Then
+                            ReadFileName(nn) = File_Name : nn = nn + 1
                         End If
                     Next
                     NumFiles = nn
@@ -518,12 +518,13 @@ Partial Public Class MDSmooth
                     If Cur_Path_Param = "" Then Cur_Path_Param = Default_Path
                     TbSaveFolder.Text = Trim(Cur_Path_Param)
                 End If
+                SaveFilePath = Trim(TbSaveFolder.Text)
         End Select
     End Sub
 
     ''' <summary>
-    ''' SaveFilePath is set only when the user picks a folder in this browser. Text typed into
-    ''' TbSaveFolder does not change SaveFilePath here.
+    ''' SaveFilePath is set to the folder shown when the same-folder box is unchecked, and to the
+    ''' folder the user picks in this browser. Text typed into TbSaveFolder does not change it.
     ''' </summary>
     Private Sub ButSaveFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSaveFolder.Click
         Dim fb2 As New FolderBrowserDialog

@@ -101,8 +101,8 @@ Partial Public Class MDSmooth
         ProgBar.Visible = True
         ProgBar.Minimum = 0
         ' With Value set to i at the end of each pass, the bar reaches Maximum on the last file; a
-        ' single file gives Maximum 0.
-        ProgBar.Maximum = NumFiles - 1
+        ' single file, or none, gives Maximum 0.
+        ProgBar.Maximum = Math.Max(NumFiles - 1, 0)
         ProgBar.Value = 0
 
         For i = 0 To NumFiles - 1

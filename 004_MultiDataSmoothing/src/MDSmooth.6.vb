@@ -369,7 +369,11 @@ Partial Public Class MDSmooth
 
                 ' OpenMode.Output creates the file or truncates an existing one.
                 PfFile = FreeFile()
-                FileOpen(PfFile, SaveName, OpenMode.Output)
+                Try
+                    FileOpen(PfFile, SaveName, OpenMode.Output)
+                Catch ex As Exception
+                    Exit Sub
+                End Try
 
                 'Save Header info
                 For i = 0 To 4
@@ -483,7 +487,11 @@ Partial Public Class MDSmooth
 
 
         Ex3File = FreeFile()
-        FileOpen(Ex3File, SaveName, OpenMode.Output)
+        Try
+            FileOpen(Ex3File, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         'Header info
         Print(Ex3File, Ex3_Header)
@@ -569,7 +577,11 @@ Partial Public Class MDSmooth
         End If
 
         MtFile = FreeFile()
-        FileOpen(MtFile, SaveName, OpenMode.Output)
+        Try
+            FileOpen(MtFile, SaveName, OpenMode.Output)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         'Mt
         For i = 0 To (Points - 1)
@@ -660,7 +672,11 @@ Partial Public Class MDSmooth
                 End If
 
                 PfFile = FreeFile()
-                FileOpen(PfFile, SaveName, OpenMode.Output)
+                Try
+                    FileOpen(PfFile, SaveName, OpenMode.Output)
+                Catch ex As Exception
+                    Exit Sub
+                End Try
 
                 'Save Header info
                 For i = 0 To 4

@@ -415,6 +415,7 @@ Partial Public Class MDSmooth
                 ElseIf Instr2 = "Do not Smooth" Then
                     RButNoSmooth4.Checked = True
                 Else
+                    System.Windows.Forms.MessageBox.Show("wrong file format", "read file error", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
                     Exit Sub
                 End If
                 Do
@@ -437,6 +438,8 @@ Partial Public Class MDSmooth
             Catch exp As System.Exception
                 ' Covers end of file, a non-numeric count and an out-of-range block index.
                 System.Windows.Forms.MessageBox.Show("Read File Error", "Error", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
+            Finally
+                FileClose()
             End Try
         End If
     End Sub

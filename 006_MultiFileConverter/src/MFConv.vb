@@ -241,6 +241,11 @@ Public Class MFConv
 
             i = NumFiles
             For Each buf In dlg.FileNames
+                If i = 1000 Then
+                    MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit For
+                End If
                 'If "**sm.qd" is followed after "Integration FileName", so it should be cut off
                 Cutbuf = Trim(buf)
                 If Strings.Right(Cutbuf, 4) = ".ex3" Then
@@ -263,11 +268,6 @@ Public Class MFConv
                     ReadFileName(i) = buf
                     Flg_qdFile(i) = 1
                     i = i + 1
-                End If
-                If i = 1000 Then
-                    MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", _
-                    MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit For
                 End If
             Next buf
             NumFiles = i

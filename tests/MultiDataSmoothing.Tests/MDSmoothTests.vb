@@ -120,5 +120,19 @@ Public Class MDSmoothTests
                                                            SetField(m, "SaveFilePath", other)
                                                        End Sub)
         Assert.Equal(Average(Mt, 3), Ex3Rows(Path.Combine(other, "s1_s.mt"))(3)(1), 6)
+        ' Unchecked with no folder browsed, the files go to the folder the box shows.
+        Dim shown = NewFolder()
+        Smooth(1, 1, {file}, {B("7000", "7200", 0)}, Sub(m)
+                                                         SetField(m, "Cur_Path_Param", shown)
+                                                         m.CBSaveSameFolder.Checked = True
+                                                         m.CBSaveSameFolder.Checked = False
+                                                     End Sub)
+        Assert.True(IO.File.Exists(Path.Combine(shown, "s1_s.ex3")))
+        ' A target that can't be written, and a run with no file, end with the controls back on.
+        Directory.CreateDirectory(Path.Combine(dir, "s2_s.ex3"))
+        Dim blocked = Smooth(1, 1, {WriteSpectrum(Path.Combine(dir, "s2.ex3"))}, {B("7000", "7200", 0)})
+        Assert.Equal("Can Not Save a File", blocked.TbSaveFileNames.Text.Trim())
+        Assert.True(blocked.ButSelectFiles.Enabled)
+        Assert.True(Smooth(1, 1, {}, {B("7000", "7200", 0)}).ButSelectFiles.Enabled)
     End Sub
 End Class
