@@ -116,6 +116,11 @@ namespace CSVFileCreater
                 if (OpenQCfile.ShowDialog() == DialogResult.OK)
                 {
                     Flg_ReadQCFile = 1;
+                    // The list starts empty again, so a selection that is refused below leaves
+                    // nothing to add to or create from.
+                    NumQcFiles = 0;
+                    ButAddQCFile.Enabled = false;
+                    ButCreateFile.Enabled = false;
                     TbQCFileNames.Text = "";
                     TbQCStartTime.Text = "";
                     TbQCEndTime.Text = "";
@@ -142,6 +147,13 @@ namespace CSVFileCreater
                         QCFileNamewithPath[i] = Trim(FileName);
                         //ファイルを読む処理（次の一行はその処理を行うﾌｧﾝｸｼｮﾝ）
                         ReadQCFile(QCFileNamewithPath[i], i, ref QCFileName[i], ref QCRepetition[i]);
+                        // A file that could not be read as an index file, or that lists no scan,
+                        // is left out and its slot reused.
+                        if (QCRepetition[i] == 0)
+                        {
+                            MessageBox.Show("Can not read " + FileName, "read file error", MessageBoxButtons.OK);
+                            continue;
+                        }
                         // The folder is the full path minus the length of the name recorded inside
                         // the file. For "C:\d\a.qc" (9 characters) and name "a.qc" (4), the result
                         // is "C:\d\". The recorded name must equal the file's actual name for this
@@ -151,8 +163,7 @@ namespace CSVFileCreater
                         {
                             StrQCFileName = QCFileName[i] + "\r\n";
                             StrQCStartTime = Trim(Conversions.ToString(QCScanStart[i, 0])) + "\r\n";
-                            // Uses the last scan's end time. This needs ReadQCFile to have set a
-                            // repetition count of at least 1, because an index of -1 throws.
+                            // Uses the last scan's end time; every file kept has at least one scan.
                             StrQCEndTime = Trim(Conversions.ToString(QCScanEnd[i, QCRepetition[i] - 1])) + "\r\n";
                             StrQCRep = Trim(Conversions.ToString(QCRepetition[i])) + "\r\n";
                         }
@@ -165,10 +176,11 @@ namespace CSVFileCreater
                         }
                         NumData = NumData + QCRepetition[i];
                         // The total is checked after adding this file. When it reaches 2000, the
-                        // handler returns before NumQcFiles and the text boxes are updated.
+                        // handler returns with the list left empty.
                         if (NumData >= 2000)
                         {
                             MessageBox.Show("Maximum tatal data number is 2000", "too many data", MessageBoxButtons.OK);
+                            NumData = 0;
                             return;
                         }
                         i = i + 1;
@@ -178,6 +190,10 @@ namespace CSVFileCreater
                             MessageBox.Show("Can not read more than 100 files", "too many files", MessageBoxButtons.OK);
                             break;
                         }
+                    }
+                    if (i == 0)
+                    {
+                        return;
                     }
                     NumQcFiles = i;
                     TbQCFileNames.Text = StrQCFileName;
@@ -233,13 +249,30 @@ namespace CSVFileCreater
                 Flg_ReadQCFile = 1;
                 //ファイルの何本目を指定しているのか
                 i = NumQcFiles;
+                // A refused add keeps the list and the total as they were shown before it.
+                int NumDataBeforeAdd = NumData;
+                StrQCFileName = TbQCFileNames.Text;
+                StrQCStartTime = TbQCStartTime.Text;
+                StrQCEndTime = TbQCEndTime.Text;
+                StrQCRep = TbQCRep.Text;
                 //一つ一つファイルを処理
                 foreach (string f in OpenQCfile.FileNames)
                 {
+                    //１００ファイル以上読み込む時はこうなる
+                    if (i == 100)
+                    {
+                        MessageBox.Show("Can not read more than 100 files", "too many files", MessageBoxButtons.OK);
+                        break;
+                    }
                     FileName = f;
                     QCFileNamewithPath[i] = Trim(FileName);
                     //ファイルを読む処理（次の一行はその処理を行うﾌｧﾝｸｼｮﾝ）
                     ReadQCFile(QCFileNamewithPath[i], i, ref QCFileName[i], ref QCRepetition[i]);
+                    if (QCRepetition[i] == 0)
+                    {
+                        MessageBox.Show("Can not read " + FileName, "read file error", MessageBoxButtons.OK);
+                        continue;
+                    }
                     QCFilePath[i] = Strings.Mid(Trim(QCFileNamewithPath[i]), 1, Strings.Len(Trim(QCFileNamewithPath[i])) - Strings.Len(Trim(QCFileName[i])));
                     if (i == 0)
                     {
@@ -259,15 +292,11 @@ namespace CSVFileCreater
                     if (NumData >= 2000)
                     {
                         MessageBox.Show("Maximum tatal data number is 2000", "too many data", MessageBoxButtons.OK);
+                        NumData = NumDataBeforeAdd;
+                        Flg_ReadQCFile = 0;
                         return;
                     }
                     i = i + 1;
-                    //１００ファイル以上読み込む時はこうなる
-                    if (i == 100)
-                    {
-                        MessageBox.Show("Can not read more than 100 files", "too many files", MessageBoxButtons.OK);
-                        break;
-                    }
                 }
                 NumQcFiles = i;
                 TbQCFileNames.Text = StrQCFileName;
@@ -406,6 +435,7 @@ namespace CSVFileCreater
             int file_open;
             string Line;
             int i, j;
+            Rep = 0;
             //ファイルを開く
             try
             {
@@ -466,8 +496,19 @@ namespace CSVFileCreater
                             // 31-49 (19 characters) and end time as the last 19 characters of the
                             // trimmed line. Both times are parsed with the current culture.
                             ReadFileName[QCNum, j - 1] = Trim(Strings.Left(Line, 27));
-                            QCScanStart[QCNum, j - 1] = Convert.ToDateTime(Trim(Strings.Mid(Line, 31, 19)));
-                            QCScanEnd[QCNum, j - 1] = Convert.ToDateTime(Trim(Strings.Right(Trim(Line), 19)));
+                            // A time that does not parse fails the whole file, with no scan kept.
+                            try
+                            {
+                                QCScanStart[QCNum, j - 1] = Convert.ToDateTime(Trim(Strings.Mid(Line, 31, 19)));
+                                QCScanEnd[QCNum, j - 1] = Convert.ToDateTime(Trim(Strings.Right(Trim(Line), 19)));
+                            }
+                            catch (FormatException)
+                            {
+                                cReader.Close();
+                                FileClose();
+                                Rep = 0;
+                                return;
+                            }
                             Rep = j;
                             j = j + 1;
                         }
@@ -793,10 +834,25 @@ namespace CSVFileCreater
             else if (RButDefineStartTime.Checked)
             {
                 // Assembles "year/month/day h:m:s" from the controls and parses it with the
-                // current culture. The year box is free text, so a non-numeric year makes
-                // Convert.ToDateTime throw.
-                StartTime = Convert.ToDateTime(Trim(TbStartYear.Text) + "/" + Trim(Conversions.ToString(NudStartMonth.Value)) + "/" + Trim(Conversions.ToString(NudStartDay.Value)) + " "
+                // current culture. The year box is free text; a time that does not parse stops
+                // the run before anything is read, with the controls enabled again.
+                try
+                {
+                    StartTime = Convert.ToDateTime(Trim(TbStartYear.Text) + "/" + Trim(Conversions.ToString(NudStartMonth.Value)) + "/" + Trim(Conversions.ToString(NudStartDay.Value)) + " "
                                + Trim(Conversions.ToString(NudStartHour.Value)) + ":" + Trim(Conversions.ToString(NudStartMin.Value)) + ":" + Trim(Conversions.ToString(NudStartSec.Value)));
+                }
+                catch (FormatException)
+                {
+                    MessageBox.Show("Check the start time", "start time error", MessageBoxButtons.OK, MessageBoxIcon.Hand);
+                    GBQCFile.Enabled = true;
+                    GBReadFileName.Enabled = true;
+                    GBStartTime.Enabled = true;
+                    GBRex.Enabled = true;
+                    GBTimeScale.Enabled = true;
+                    GBOutPutFile.Enabled = true;
+                    GBSetFileName.Enabled = true;
+                    return;
+                }
             }
 
             ProgBar.Visible = true;
