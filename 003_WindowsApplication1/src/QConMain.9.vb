@@ -124,21 +124,15 @@ Partial Public Class QConMain
                          + (Int_I0_cps_Raw(PrP - 1) * Energy(PrP) - Int_I0_cps_Raw(PrP) * Energy(PrP - 1)) _
                          / (Energy(PrP) - Energy(PrP - 1))
                     End If
-                Case End_point - 1
-                    Int_Mt(IntP) = ((Int_Mt_raw(PrP) - Int_Mt_raw(PrP - 1)) _
-                         / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
-                         + (Int_Mt_raw(PrP - 1) * Energy(PrP) - Int_Mt_raw(PrP) * Energy(PrP - 1)) _
-                         / (Energy(PrP) - Energy(PrP - 1))
-                    If Flg_FileFormat = 0 Then              'Interpolated I0
-                        Int_I0_cps(IntP) = ((Int_I0_cps_Raw(PrP) - Int_I0_cps_Raw(PrP - 1)) _
-                         / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
-                         + (Int_I0_cps_Raw(PrP - 1) * Energy(PrP) - Int_I0_cps_Raw(PrP) * Energy(PrP - 1)) _
-                         / (Energy(PrP) - Energy(PrP - 1))
-                    End If
-                ' Targets at or past the End_point energy take its value unchanged. Those below
-                ' it lie between PrP-1 and PrP and get the line through these two points.
-                Case End_point
-                    If PublicVariable.IntEnergy(IntP) < Energy(PrP) Then
+                ' Targets at or past the End_point energy take its value unchanged. The others
+                ' lie between PrP-1 and PrP and get the line through these two points.
+                Case End_point - 1, End_point
+                    If PrP = End_point AndAlso PublicVariable.IntEnergy(IntP) >= Energy(PrP) Then
+                        Int_Mt(IntP) = Int_Mt_raw(PrP)          'Interpolated Absorption
+                        If Flg_FileFormat = 0 Then              'Interpolated I0
+                            Int_I0_cps(IntP) = Int_I0_cps_Raw(PrP)
+                        End If
+                    Else
                         Int_Mt(IntP) = ((Int_Mt_raw(PrP) - Int_Mt_raw(PrP - 1)) _
                              / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
                              + (Int_Mt_raw(PrP - 1) * Energy(PrP) - Int_Mt_raw(PrP) * Energy(PrP - 1)) _
@@ -148,11 +142,6 @@ Partial Public Class QConMain
                              / (Energy(PrP) - Energy(PrP - 1))) * PublicVariable.IntEnergy(IntP) _
                              + (Int_I0_cps_Raw(PrP - 1) * Energy(PrP) - Int_I0_cps_Raw(PrP) * Energy(PrP - 1)) _
                              / (Energy(PrP) - Energy(PrP - 1))
-                        End If
-                    Else
-                        Int_Mt(IntP) = Int_Mt_raw(PrP)          'Interpolated Absorption
-                        If Flg_FileFormat = 0 Then              'Interpolated I0
-                            Int_I0_cps(IntP) = Int_I0_cps_Raw(PrP)
                         End If
                     End If
                 Case Start_Point + 2
