@@ -338,7 +338,7 @@ namespace CSVFileCreater
             {
                 return;
             }
-            int i, j, k, l, m, n, o, p,q;
+            int i, j, m;
             string TempFilenameWithPath, TempFileName, TempFilePath;
             int TempQCRep;
             DateTime[] TempStartTime,TempEndTime;
@@ -347,14 +347,13 @@ namespace CSVFileCreater
             TempEndTime = new DateTime[1000];
             string[] TempReadFileName;
             TempReadFileName = new string[1000];
-            q = 0;
             // Exchange sort by the first scan's start time. Each swap moves the file's name, path
             // text, count and all per-scan rows through the temporaries.
-            for (i = 0, k = NumQcFiles - 2; i <= k; i++)
+            for (i = 0; i <= NumQcFiles - 2; i++)
             {
-                for (j =i+1, l = NumQcFiles - 1; j <= l; j++)
+                for (j = i+1; j <= NumQcFiles - 1; j++)
                 {
-                    if (DateTime.Compare(QCScanStart[i, q], QCScanStart[j, q]) > 0)
+                    if (DateTime.Compare(QCScanStart[i, 0], QCScanStart[j, 0]) > 0)
                         {
                             //一本目のファイルの情報をテンポラリに入れる
                             TempFilenameWithPath = QCFileNamewithPath[j];
@@ -364,7 +363,7 @@ namespace CSVFileCreater
                             // Only the first QCRepetition entries of each row are copied. Slots
                             // beyond a file's count may keep values from the other file, but
                             // readers stop at the count.
-                            for (m = 0, n = QCRepetition[j] - 1; m <= n; m++)
+                            for (m = 0; m <= QCRepetition[j] - 1; m++)
                             {
                                 TempStartTime[m] = QCScanStart[j, m];
                                 TempEndTime[m] = QCScanEnd[j, m];
@@ -375,7 +374,7 @@ namespace CSVFileCreater
                             QCFilePath[j] = QCFilePath[i];
                             QCFileName[j] = QCFileName[i];
                             QCRepetition [j]= QCRepetition[i];
-                            for (m = 0, n = QCRepetition[i] - 1; m <= n; m++)
+                            for (m = 0; m <= QCRepetition[i] - 1; m++)
                             {
                                 QCScanStart[j,m]= QCScanStart[i,m];
                                 QCScanEnd[j,m] = QCScanEnd[i,m];
@@ -386,7 +385,7 @@ namespace CSVFileCreater
                             QCFilePath[i] = TempFilePath;
                             QCFileName[i] = TempFileName;
                             QCRepetition[i] = TempQCRep;
-                            for (m = 0, o = TempQCRep - 1; m <= o; m++)
+                            for (m = 0; m <= TempQCRep - 1; m++)
                             {
                                 QCScanStart[i, m] = TempStartTime[m];
                                 QCScanEnd[i, m] = TempEndTime[m];
@@ -396,7 +395,7 @@ namespace CSVFileCreater
                 }
             }
             //新しい順番で表示
-            for (i = 0, p = NumQcFiles - 1; i <= p; i++)
+            for (i = 0; i <= NumQcFiles - 1; i++)
             {
                 if (i == 0)
                 {
@@ -434,7 +433,7 @@ namespace CSVFileCreater
             //デファイルのファイル名を読む
             int file_open;
             string Line;
-            int i, j;
+            int j;
             Rep = 0;
             //ファイルを開く
             try
@@ -444,7 +443,7 @@ namespace CSVFileCreater
                 // below, and FileClose releases the handle.
                 FileOpen(file_open, ReadFilePath, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -687,8 +686,8 @@ namespace CSVFileCreater
             GBOutPutFile.Enabled = false;
             GBSetFileName.Enabled = false;
 
-            int i,l,o;
-            int j, m, n, p;
+            int i, l, m, n;
+            int MaxPerFile, NumOutputFiles, FirstScan, LastScan;
             string DataFileName;
             string[] WholeFileName = new string[NumData+1];
             DateTime[] WholeScanStart = new DateTime[NumData + 1];
@@ -808,7 +807,7 @@ namespace CSVFileCreater
             m = 0;
             for (i = 0; i <= NumQcFiles - 1; i++)
             {
-                for (l = 0, n = QCRepetition[i] - 1; l <= n; l++)
+                for (l = 0; l <= QCRepetition[i] - 1; l++)
                 {
                     // Builds each spectrum file path from the scan name in the index file. It
                     // keeps the index file's folder, adds the front identifier, drops the last
@@ -863,7 +862,7 @@ namespace CSVFileCreater
             ProgBar.Value = 0;
 
             //何分後に測定されたかを計算して、データファイルを読み込む。
-            for (i = 0, o = NumData - 1; i <= o; i++)
+            for (i = 0; i <= NumData - 1; i++)
             {
                 switch(Flg_TimeScale)
                 {
@@ -1016,35 +1015,33 @@ namespace CSVFileCreater
                     switch (Flg_MaxDataNumber)
                     {
                         case 0:
-                            j = Convert.ToInt32(NudMaxDataNumber.Value);
+                            MaxPerFile = Convert.ToInt32(NudMaxDataNumber.Value);
                             // Works out how many output files the split needs: ceiling of NumData
-                            // over the per-file maximum j. For example, NumData 600 and j 255
-                            // give ceiling(600 / 255) = 3 files.
-                            o = Convert.ToInt32(Math.Round(Math.Ceiling((double)NumData / (double)j))); //データファイルの数
+                            // over the per-file maximum. For example, NumData 600 and MaxPerFile
+                            // 255 give ceiling(600 / 255) = 3 files.
+                            NumOutputFiles = Convert.ToInt32(Math.Ceiling((double)NumData / MaxPerFile)); //データファイルの数
                             // Removes the four-character ".csv" extension so the part number can
                             // go before it.
                             DataFileName = Strings.Mid( Trim(SaveFileName), 1, Strings.Len(Trim(SaveFileName)) - 4);//最後の.csvを取って入れる
-                            int bottom = 0;
-                            int count = o - 1;
-                            for (n = bottom; n <= count; n++)
+                            for (n = 0; n <= NumOutputFiles - 1; n++)
                             {
-                                // File n takes scans j*n to j*(n+1)-1, and the last file is cut
-                                // off at NumData - 1. With NumData 600 and j 255 the files hold
-                                // 0..254, 255..509 and 510..599.
-                                p = j * n;
-                                i = j * (n + 1) - 1;
-                                if (i >= (NumData - 1))
+                                // File n takes scans MaxPerFile*n to MaxPerFile*(n+1)-1, and the
+                                // last file is cut off at NumData - 1. With NumData 600 and
+                                // MaxPerFile 255 the files hold 0..254, 255..509 and 510..599.
+                                FirstScan = MaxPerFile * n;
+                                LastScan = MaxPerFile * (n + 1) - 1;
+                                if (LastScan >= (NumData - 1))
                                 {
-                                    i = NumData - 1;
+                                    LastScan = NumData - 1;
                                 }
                                 // Each part gets "_n" before the extension, counting from 0.
                                 // SaveFileName is reassigned here, so after a split run it holds
                                 // the last part's name, not the name the user chose.
                                 SaveFileName = DataFileName + "_" + Convert.ToString(n) + ".csv";
-                                SaveCSVFile(p, i, SaveFileName, xscale, TimeScale, yscale);
+                                SaveCSVFile(FirstScan, LastScan, SaveFileName, xscale, TimeScale, yscale);
                                 // Advances the bar through the write half in equal steps per part
                                 // file.
-                                ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1) + (double)(NumData - 1) / o * (n + 1)));
+                                ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1) + (double)(NumData - 1) / NumOutputFiles * (n + 1)));
                                 Application.DoEvents();
                             }
                             break;
@@ -1059,28 +1056,26 @@ namespace CSVFileCreater
                     switch (Flg_MaxDataNumber)
                     {
                         case 0:
-                            j = Convert.ToInt32(NudMaxDataNumber.Value);
-                            // Same split count as in the CSV branch: ceiling(NumData / j)
-                            // files.
-                            o = Convert.ToInt32(Math.Round(Math.Ceiling((double)NumData / (double)j))); //データファイルの数
+                            MaxPerFile = Convert.ToInt32(NudMaxDataNumber.Value);
+                            // Same split count as in the CSV branch: ceiling(NumData /
+                            // MaxPerFile) files.
+                            NumOutputFiles = Convert.ToInt32(Math.Ceiling((double)NumData / MaxPerFile)); //データファイルの数
                             // Removes the four-character ".dat" extension so the part number can
                             // go before it.
                             DataFileName = Strings.Mid(Trim(SaveFileName), 1, Strings.Len(Trim(SaveFileName)) - 4); //最後の.datを取って入れる
-                            int top = 0;
-                            int last = o - 1;
-                            for (n = top; n <= last; n++)
+                            for (n = 0; n <= NumOutputFiles - 1; n++)
                             {
-                                // Same range rule as in the CSV branch. Part n holds scans j*n to
-                                // j*(n+1)-1, cut off at NumData - 1.
-                                p = j * n;
-                                i = j * (n + 1) - 1;
-                                if (i >= (NumData - 1))
+                                // Same range rule as in the CSV branch. Part n holds scans
+                                // MaxPerFile*n to MaxPerFile*(n+1)-1, cut off at NumData - 1.
+                                FirstScan = MaxPerFile * n;
+                                LastScan = MaxPerFile * (n + 1) - 1;
+                                if (LastScan >= (NumData - 1))
                                 {
-                                    i = NumData - 1;
+                                    LastScan = NumData - 1;
                                 }
                                 SaveFileName = DataFileName + "_" + Convert.ToString(n) + ".dat";
-                                SaveGnuplotFormat(p, i, SaveFileName, xscale, TimeScale, yscale);
-                                ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1) + (double)(NumData - 1) / o * (n + 1)));
+                                SaveGnuplotFormat(FirstScan, LastScan, SaveFileName, xscale, TimeScale, yscale);
+                                ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1) + (double)(NumData - 1) / NumOutputFiles * (n + 1)));
                                 Application.DoEvents();
                             }
                             break;
@@ -1108,11 +1103,10 @@ namespace CSVFileCreater
         }
         #endregion
 
-        #region Save File
+        #region Read and Save Data Files
         //ex3ファイルのデータを読み込む処理
         private void ReadEx3(int rep, string Name) 
         {
-            double a;
             double[] XReadData;
             int file_open;
             string Line;
@@ -1125,7 +1119,7 @@ namespace CSVFileCreater
                 // the separate StreamReader below, and FileClose releases this handle.
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -1147,7 +1141,7 @@ namespace CSVFileCreater
                 }
                 int j = 0;
                 int k;
-                string l_string;
+                string Character;
                 Line = Trim(cReader.ReadLine());
                 try
                 {
@@ -1155,14 +1149,13 @@ namespace CSVFileCreater
                     {
                         if (Strings.Len(Line) != 0)
                         {
-                            k = 1;
                             // Looks for the X/Y separator only within the first 14 characters. If
                             // none is found, the line is taken as fixed width: X in columns 1-14
                             // and Y from column 15.
                             for (k = 1; k <= 14; k++)
                             {
-                                l_string = Strings.Mid(Line, k, 1);
-                                if (l_string == " ")
+                                Character = Strings.Mid(Line, k, 1);
+                                if (Character == " ")
                                 {
                                     XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                     // X is the text up to and including the first space or tab
@@ -1171,7 +1164,7 @@ namespace CSVFileCreater
                                     YData[rep, j] = Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
                                     break;
                                 }
-                                else if (l_string == "\t")
+                                else if (Character == "\t")
                                 {
                                     XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                     YData[rep, j] = Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
@@ -1200,7 +1193,7 @@ namespace CSVFileCreater
                         }
                     }
                 }
-                catch(Exception ex)
+                catch (Exception)
                 {
                     MessageBox.Show("Illegal File Format", "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand);
                     cReader.Close();
@@ -1215,7 +1208,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -1229,10 +1222,9 @@ namespace CSVFileCreater
                 // still passes. A mismatch above 0.01 returns with Flg_CheckEnergy still 1, which
                 // is logged as "Different Energy Axis". YData for the scan has already been
                 // filled.
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
-                    a = XData[j] - XReadData[j];
-                    if (Math.Abs(a) > 0.01)
+                    if (Math.Abs(XData[j] - XReadData[j]) > 0.01)
                     {
                         return;
                     }
@@ -1244,7 +1236,6 @@ namespace CSVFileCreater
         //Mtファイルのデータを読み込む処理
         private void ReadMtFile(int rep, string Name)
         {
-            double a;
             double[] XReadData;
             int file_open;
             string Line;
@@ -1254,7 +1245,7 @@ namespace CSVFileCreater
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -1262,7 +1253,7 @@ namespace CSVFileCreater
                 System.IO.StreamReader cReader = new System.IO.StreamReader(Name);
                 int j=0;
                 int k;
-                string l_string;
+                string Character;
                 // Mt files have no section markers, so every non-blank line in the file is a data
                 // point.
                 Line = Trim(cReader.ReadLine());
@@ -1274,17 +1265,16 @@ namespace CSVFileCreater
                         // characters, otherwise a fixed 14-character X field.
                         if (Strings.Len(Line) != 0)
                         {
-                                k = 1;
                                 for (k = 1; k <= 14; k++)
                                 {
-                                    l_string = Strings.Mid(Line, k, 1);
-                                    if (l_string == " ") 
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == " ") 
                                     {
                                     XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                     YData[rep, j] = Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
                                     break;
                                     }
-                                    else if (l_string == "\t")
+                                    else if (Character == "\t")
                                     {
                                         XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                         YData[rep, j] = Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
@@ -1308,7 +1298,7 @@ namespace CSVFileCreater
                         Line = Trim(cReader.ReadLine());
                     }
                 }
-                catch (Exception ex)
+                catch (Exception)
                 {
                     MessageBox.Show("Illegal File Format", "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand);
                     cReader.Close();
@@ -1321,7 +1311,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -1331,10 +1321,9 @@ namespace CSVFileCreater
             Flg_ReadData = 0;
             if (rep != 0)
             {
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
-                    a = XData[j] - XReadData[j];
-                    if (Math.Abs(a) > 0.01)
+                    if (Math.Abs(XData[j] - XReadData[j]) > 0.01)
                     {
                         return;
                     }
@@ -1347,7 +1336,6 @@ namespace CSVFileCreater
         {
             double[] XReadData;
             double[] M0_d,M0_norm,BG,MT_BG;
-            double a;
             int file_open;
             string Line;
             XReadData = new double[8913];
@@ -1361,7 +1349,7 @@ namespace CSVFileCreater
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -1380,7 +1368,7 @@ namespace CSVFileCreater
                 }
                 int j = 0;
                 int k;
-                string l;
+                string Character;
                 int m=0;
                 Line = Trim(cReader.ReadLine());
                 try
@@ -1389,14 +1377,13 @@ namespace CSVFileCreater
                     {
                         if (Strings.Len(Line) != 0)
                         {
-                            k = 1;
                                 // Each field scan starts after the previous tab. If a line runs
                                 // out before the next expected tab, the whole file is dropped and
                                 // Flg_ReadData stays 1.
                                 for (k = 1; k <=Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                         m = k;
@@ -1418,8 +1405,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m + 1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         M0_d[j] = Convert.ToDouble(Trim(Strings.Mid(Line, m + 1, k - m - 1)));
                                         m = k;
@@ -1439,8 +1426,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m+1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         M0_norm[j] = Convert.ToDouble(Trim(Strings.Mid(Line, m + 1, k - m - 1)));
                                         m = k;
@@ -1460,8 +1447,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m+1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         // The fourth field runs up to the last tab, and the fifth
                                         // is everything after it. A line whose last tab is missing
@@ -1486,7 +1473,7 @@ namespace CSVFileCreater
                         }
                     }
                 }
-                catch(Exception ex)
+                catch (Exception)
                 {
                     cReader.Close();
                     FileClose();
@@ -1503,7 +1490,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -1513,25 +1500,25 @@ namespace CSVFileCreater
             switch (Flg_Target)
             {
                 case 1:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = M0_d[j];
                     }
                     break;
                 case 2:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = M0_norm[j];
                     }
                     break;
                 case 3:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] =BG[j];
                     }
                     break;
                 case 4:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] =MT_BG[j];
                     }
@@ -1551,10 +1538,9 @@ namespace CSVFileCreater
             // The axis must match the first scan within 0.01, as in ReadEx3.
             if (rep != 0)
             {
-                 for (j = 0, k = DataPoints - 1; j <= k; j++)
+                 for (j = 0; j <= DataPoints - 1; j++)
                    {
-                    a = XData[j] - XReadData[j];
-                    if (Math.Abs(a) > 0.01)
+                    if (Math.Abs(XData[j] - XReadData[j]) > 0.01)
                     {
                          Array.Clear(M0_d, 0, 8912);
                          Array.Clear(M0_norm, 0, 8912);
@@ -1578,7 +1564,6 @@ namespace CSVFileCreater
         /// </summary>
         private void ReadRexXI(int rep, string Name)
         {
-            double a;
             double[] XReadData;
             int file_open;
             string Line;
@@ -1589,7 +1574,7 @@ namespace CSVFileCreater
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -1608,7 +1593,7 @@ namespace CSVFileCreater
                 }
                 int j = 0;
                 int k;
-                string l;
+                string Character;
                 // This line is not trimmed, unlike later lines, so leading blanks on the first
                 // data line stay in the field text until Trim in the conversion.
                 Line = cReader.ReadLine();
@@ -1618,11 +1603,10 @@ namespace CSVFileCreater
                     {
                         if (Strings.Len(Line) != 0)
                         {
-                            k = 1;
                             for (k = 1; k <=Strings.Len(Line); k++)
                             {
-                                l = Strings.Mid(Line, k, 1);
-                                if (l == "\t")
+                                Character = Strings.Mid(Line, k, 1);
+                                if (Character == "\t")
                                 {
                                     XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                     YData[rep, j]=Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
@@ -1650,7 +1634,7 @@ namespace CSVFileCreater
                         }
                     }
                 }
-                catch (Exception ex)
+                catch (Exception)
                 {
                         cReader.Close();
                         FileClose();
@@ -1664,7 +1648,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -1672,11 +1656,10 @@ namespace CSVFileCreater
             Flg_ReadData = 0;
             if (rep != 0)
             {
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
-                    a = XData[j] - XReadData[j];
                     // The XI axis uses a tighter tolerance, 0.001, over all DataPoints points.
-                    if (Math.Abs(a) > 0.001)
+                    if (Math.Abs(XData[j] - XReadData[j]) > 0.001)
                     {
                         Array.Clear(XReadData, 0, 8912);
                         return;
@@ -1691,7 +1674,6 @@ namespace CSVFileCreater
         /// </summary>
         private void ReadRexED(int rep, string Name)
         {
-            double a;
             double[] XReadData;
             int file_open;
             string Line;
@@ -1702,7 +1684,7 @@ namespace CSVFileCreater
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -1721,7 +1703,7 @@ namespace CSVFileCreater
                 }
                 int j = 0;
                 int k;
-                string l;
+                string Character;
                 Line = cReader.ReadLine();
                 try
                 {
@@ -1729,11 +1711,10 @@ namespace CSVFileCreater
                     {
                         if (Strings.Len(Line) != 0)
                         {
-                            k = 1;
                             for (k = 1; k <=Strings.Len(Line); k++)
                             {
-                                l = Strings.Mid(Line, k, 1);
-                                if (l == "\t")
+                                Character = Strings.Mid(Line, k, 1);
+                                if (Character == "\t")
                                 {
                                     XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                     YData[rep, j]=Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
@@ -1761,7 +1742,7 @@ namespace CSVFileCreater
                         }
                     }
                 }
-                catch(Exception ex)
+                catch (Exception)
                 {
                     cReader.Close();
                     FileClose();
@@ -1774,7 +1755,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -1785,8 +1766,7 @@ namespace CSVFileCreater
                 // Only the first two X values are compared, and they must match exactly.
                 for (j = 0; j <=1; j++)
                 {
-                    a = XData[j] - XReadData[j];
-                    if (Math.Abs(a) > 0)
+                    if (Math.Abs(XData[j] - XReadData[j]) > 0)
                     {
                         Array.Clear(XReadData, 0, 8912);
                         return;
@@ -1804,7 +1784,6 @@ namespace CSVFileCreater
         {
             double[] XReadData;
             double[] ft_re, ft_im, ft_power;
-            double a;
             int file_open;
             string Line;
             XReadData = new double[8913];
@@ -1817,7 +1796,7 @@ namespace CSVFileCreater
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -1836,7 +1815,7 @@ namespace CSVFileCreater
                 }
                 int j = 0;
                 int k;
-                string l;
+                string Character;
                 int m=0;
                 Line = Trim(cReader.ReadLine());
                 try
@@ -1845,11 +1824,10 @@ namespace CSVFileCreater
                     {
                         if (Strings.Len(Line) != 0)
                         {
-                            k = 1;
                                 for (k = 1; k <=Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                         m = k;
@@ -1868,8 +1846,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m + 1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         ft_re[j] = Convert.ToDouble(Trim(Strings.Mid(Line, m + 1, k - m - 1)));
                                         m = k;
@@ -1888,8 +1866,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m+1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         ft_im[j] = Convert.ToDouble(Trim(Strings.Mid(Line, m + 1, k - m - 1)));
                                         ft_power[j] = Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
@@ -1910,7 +1888,7 @@ namespace CSVFileCreater
                         }
                     }
                 }
-                catch(Exception ex)
+                catch (Exception)
                 {
                     cReader.Close();
                     FileClose();
@@ -1926,7 +1904,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -1934,19 +1912,19 @@ namespace CSVFileCreater
             switch (Flg_Target)
             {
                 case 7:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = ft_re[j];
                     }
                     break;
                 case 8:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = ft_im[j];
                     }
                     break;
                 case 9:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = ft_power[j];
                     }
@@ -1965,8 +1943,7 @@ namespace CSVFileCreater
                 // is no tolerance here, unlike the energy formats.
                 for (j = 0; j <=1; j++)
                 {
-                    a = XData[j] - XReadData[j];
-                    if (Math.Abs(a) != 0)
+                    if (Math.Abs(XData[j] - XReadData[j]) != 0)
                     {
                          Array.Clear(ft_re, 0, 8912);
                          Array.Clear(ft_im, 0, 8912);
@@ -1992,7 +1969,6 @@ namespace CSVFileCreater
         {
             double[] XReadData;
             double[] fit_obs, fit_cal;
-            double a;
             int file_open;
             string Line;
             XReadData = new double[8913];
@@ -2004,7 +1980,7 @@ namespace CSVFileCreater
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -2023,7 +1999,7 @@ namespace CSVFileCreater
                 }
                 int j = 0;
                 int k;
-                string l;
+                string Character;
                 int m=0;
                 Line = Trim(cReader.ReadLine());
                 try
@@ -2032,11 +2008,10 @@ namespace CSVFileCreater
                     {
                         if (Strings.Len(Line) != 0)
                         {
-                            k = 1;
                                 for (k = 1; k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                         m = k;
@@ -2054,8 +2029,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m+1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         // The observed value runs up to the second tab, and the
                                         // calculated value is everything after it.
@@ -2078,7 +2053,7 @@ namespace CSVFileCreater
                         }
                     }
                 }
-                catch(Exception ex)
+                catch (Exception)
                 {
                     cReader.Close();
                     FileClose();
@@ -2093,7 +2068,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -2101,13 +2076,13 @@ namespace CSVFileCreater
             switch (Flg_Target)
             {
                 case 10:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = fit_obs[j];
                     }
                     break;
                 case 11:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = fit_cal[j];
                     }
@@ -2124,8 +2099,7 @@ namespace CSVFileCreater
                 // As with FT, the first two X values must match exactly.
                 for (j = 0; j <=1; j++)
                 {
-                    a = XData[j] - XReadData[j];
-                    if (Math.Abs(a) != 0)
+                    if (Math.Abs(XData[j] - XReadData[j]) != 0)
                     {
                          Array.Clear(fit_obs, 0, 8912);
                          Array.Clear(fit_cal, 0, 8912);
@@ -2148,7 +2122,6 @@ namespace CSVFileCreater
         {
             double[] XReadData;
             double[] ft_re, ft_im, ft_power;
-            double a;
             int file_open;
             string Line;
             XReadData = new double[8913];
@@ -2161,7 +2134,7 @@ namespace CSVFileCreater
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared);
             }
-            catch (Exception ex)
+            catch (Exception)
             {
                 FileClose();
                 return;
@@ -2180,7 +2153,7 @@ namespace CSVFileCreater
                 }
                 int j = 0;
                 int k;
-                string l;
+                string Character;
                 int m=0;
                 Line = Trim(cReader.ReadLine());
                 try
@@ -2189,11 +2162,10 @@ namespace CSVFileCreater
                     {
                         if (Strings.Len(Line) != 0)
                         {
-                            k = 1;
                                 for (k = 1; k <=Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         XReadData[j] = Convert.ToDouble(Trim(Strings.Mid(Line, 1, k)));
                                         m = k;
@@ -2212,8 +2184,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m + 1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t")
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t")
                                     {
                                         ft_re[j] = Convert.ToDouble(Trim(Strings.Mid(Line, m + 1, k - m - 1)));
                                         m = k;
@@ -2232,8 +2204,8 @@ namespace CSVFileCreater
                                 }
                                 for (k = (m+1); k <= Strings.Len(Line); k++)
                                 {
-                                    l = Strings.Mid(Line, k, 1);
-                                    if (l == "\t") 
+                                    Character = Strings.Mid(Line, k, 1);
+                                    if (Character == "\t") 
                                     {
                                         ft_im[j] = Convert.ToDouble(Trim(Strings.Mid(Line, m + 1, k - m - 1)));
                                         ft_power[j] = Convert.ToDouble(Trim(Strings.Mid(Line, k + 1, Strings.Len(Line) - k)));
@@ -2254,7 +2226,7 @@ namespace CSVFileCreater
                         }
                     }
                 }
-                catch(Exception ex)
+                catch (Exception)
                 {
                     cReader.Close();
                     FileClose();
@@ -2270,7 +2242,7 @@ namespace CSVFileCreater
             if (rep == 0)
             {
                 DataPoints = j;
-                for (j = 0, k = DataPoints - 1; j <= k; j++)
+                for (j = 0; j <= DataPoints - 1; j++)
                 {
                     XData[j] = XReadData[j];
                 }
@@ -2278,19 +2250,19 @@ namespace CSVFileCreater
             switch (Flg_Target)
             {
                 case 12:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = ft_re[j];
                     }
                     break;
                 case 13:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = ft_im[j];
                     }
                     break;
                 case 14:
-                    for (j = 0, k = DataPoints - 1; j <= k; j++)
+                    for (j = 0; j <= DataPoints - 1; j++)
                     {
                         YData[rep, j] = ft_power[j];
                     }
@@ -2308,8 +2280,7 @@ namespace CSVFileCreater
                 // As with FT, the first two X values must match exactly.
                 for (j = 0; j <=1; j++)
                 {
-                    a = XData[j] - XReadData[j];
-                    if (Math.Abs(a) != 0)
+                    if (Math.Abs(XData[j] - XReadData[j]) != 0)
                     {
                          Array.Clear(ft_re, 0, 8912);
                          Array.Clear(ft_im, 0, 8912);
@@ -2339,46 +2310,38 @@ namespace CSVFileCreater
                 }
             }
                 int file_open;
-                int i,j;
-                string ColumnTitle;
+                int i;
+                string OutputLine;
                 file_open = FreeFile();
                 FileOpen(file_open, Name, OpenMode.Output);
                 // The first cell labels all three quantities, for example "E [eV]/Mt/Time [min]".
                 // Then comes one time column per successful scan in the range, each followed by a
                 // comma.
-                ColumnTitle = XScale + "/"+YScale+"/Time ["+Scale+"],";
-                for (i = StartNum, j = EndNum; i <= j; i++)
+                OutputLine = XScale + "/"+YScale+"/Time ["+Scale+"],";
+                for (i = StartNum; i <= EndNum; i++)
                 {
                     // Failed scans are left out of both the header and every data row, so each
                     // remaining column lines up with its time.
                     if (Flg_InputData[i] == 0)
                     {
-                        ColumnTitle = ColumnTitle + Convert.ToString(DiffTime[i]) + ",";
-                    }
-                    else if (Flg_InputData[i] == 1)
-                    {
-                        ColumnTitle=ColumnTitle;
+                        OutputLine = OutputLine + Convert.ToString(DiffTime[i]) + ",";
                     }
                 }
-                PrintLine(file_open, ColumnTitle);
-                int n, k;
-                for (n = 0, k = DataPoints - 1; n <= k; n++)
+                PrintLine(file_open, OutputLine);
+                int n;
+                for (n = 0; n <= DataPoints - 1; n++)
                 {
                     // One row per X point: X, then this point's Y for each successful scan. Each
                     // row ends with a trailing comma.
-                    ColumnTitle = Convert.ToString(XData[n]) + ",";
-                    for (i = StartNum, j = EndNum; i <= j; i++)
+                    OutputLine = Convert.ToString(XData[n]) + ",";
+                    for (i = StartNum; i <= EndNum; i++)
                     {
                         if (Flg_InputData[i] == 0)
                         {
-                            ColumnTitle = ColumnTitle + Convert.ToString(YData[i, n]) + ",";
-                        }
-                        else if (Flg_InputData[i] == 1)
-                        {
-                            ColumnTitle = ColumnTitle;
+                            OutputLine = OutputLine + Convert.ToString(YData[i, n]) + ",";
                         }
                     }
-                    PrintLine(file_open, ColumnTitle);
+                    PrintLine(file_open, OutputLine);
                     // Moves the bar inside the write half of its range as rows are written.
                     ProgBar.Value = Convert.ToInt32(Math.Round((NumData - 1 + (double)EndNum * n / (DataPoints - 1))));
                     Application.DoEvents();
@@ -2396,16 +2359,16 @@ namespace CSVFileCreater
                 }
             }
             int file_open;
-            int i, j, k, l;
+            int i, j;
             file_open = FreeFile();
             FileOpen(file_open, Name, OpenMode.Output);
             // The header starts with "#" so gnuplot reads it as a comment.
             PrintLine(file_open, "#Time [" + Trim(Scale) + "]", TAB(15), Trim(XScale), TAB(30), Trim(YScale));
-            for (j = StartNum, k = EndNum; j <= k; j++)
+            for (j = StartNum; j <= EndNum; j++)
             {
                 if (Flg_InputData[j] == 0)
                 {
-                    for (i = 0, l = DataPoints - 1; i <= l; i++)
+                    for (i = 0; i <= DataPoints - 1; i++)
                     {
                         PrintLine(file_open, Convert.ToString(DiffTime[j]), TAB(15), Convert.ToString(XData[i]), TAB(30), Convert.ToString(YData[j, i]));
                     }
