@@ -34,7 +34,7 @@ Partial Class ECMain
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.Label2 = New System.Windows.Forms.Label
         Me.TbIdentifier = New System.Windows.Forms.TextBox
-        Me.LblSmoothing = New System.Windows.Forms.Label
+        Me.LblShifting = New System.Windows.Forms.Label
         Me.ProgBar = New System.Windows.Forms.ProgressBar
         Me.GBSaveFolder = New System.Windows.Forms.GroupBox
         Me.ButSaveFolder = New System.Windows.Forms.Button
@@ -151,15 +151,15 @@ Partial Class ECMain
         Me.TbIdentifier.Size = New System.Drawing.Size(344, 22)
         Me.TbIdentifier.TabIndex = 0
         '
-        'LblSmoothing
+        'LblShifting
         '
-        Me.LblSmoothing.AutoSize = True
-        Me.LblSmoothing.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LblSmoothing.Location = New System.Drawing.Point(252, 2)
-        Me.LblSmoothing.Name = "LblSmoothing"
-        Me.LblSmoothing.Size = New System.Drawing.Size(254, 16)
-        Me.LblSmoothing.TabIndex = 49
-        Me.LblSmoothing.Text = "Now Smoothing 999 files... Please wait"
+        Me.LblShifting.AutoSize = True
+        Me.LblShifting.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LblShifting.Location = New System.Drawing.Point(252, 2)
+        Me.LblShifting.Name = "LblShifting"
+        Me.LblShifting.Size = New System.Drawing.Size(254, 16)
+        Me.LblShifting.TabIndex = 49
+        Me.LblShifting.Text = "Now Smoothing 999 files... Please wait"
         '
         'ProgBar
         '
@@ -225,7 +225,7 @@ Partial Class ECMain
         Me.ClientSize = New System.Drawing.Size(553, 607)
         Me.Controls.Add(Me.CBoverwrite)
         Me.Controls.Add(Me.GroupBox2)
-        Me.Controls.Add(Me.LblSmoothing)
+        Me.Controls.Add(Me.LblShifting)
         Me.Controls.Add(Me.ProgBar)
         Me.Controls.Add(Me.GBSaveFolder)
         Me.Controls.Add(Me.TbSaveFileNames)
@@ -257,7 +257,7 @@ Partial Class ECMain
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents TbIdentifier As System.Windows.Forms.TextBox
-    Friend WithEvents LblSmoothing As System.Windows.Forms.Label
+    Friend WithEvents LblShifting As System.Windows.Forms.Label
     Friend WithEvents ProgBar As System.Windows.Forms.ProgressBar
     Friend WithEvents GBSaveFolder As System.Windows.Forms.GroupBox
     Friend WithEvents ButSaveFolder As System.Windows.Forms.Button

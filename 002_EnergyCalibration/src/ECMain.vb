@@ -58,7 +58,7 @@ Public Class ECMain
         ButSaveFolder.Enabled = False
 
         ProgBar.Visible = False
-        LblSmoothing.Visible = False
+        LblShifting.Visible = False
 
         ButSelectFiles.Enabled = True
         ButAddFiles.Enabled = False
@@ -68,7 +68,7 @@ Public Class ECMain
      End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSelectFiles.Click
+    Private Sub ButSelectFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButSelectFiles.Click
         Dim FileName As String
         Dim num As Integer
         If Cur_Path_Param = "" Then
@@ -159,7 +159,7 @@ Public Class ECMain
 
         Dim ii As Integer
 
-        Dim InputMsg As String
+        Dim ResultMsg As String
         'Checking for the value of Energy to be shifted by, -ve or +ve
 
         Try
@@ -185,11 +185,11 @@ Public Class ECMain
         ButEnergyCalibration.Enabled = False
 
         'Clear the contents of TbsaveFileNames
-        InputMsg = ""
+        ResultMsg = ""
         TbSaveFileNames.Clear()
 
-        LblSmoothing.Text = "Now Shifting Energy of " & Trim(CStr(NumFiles)) & " files... Please wait"
-        LblSmoothing.Visible = True
+        LblShifting.Text = "Now Shifting Energy of " & Trim(CStr(NumFiles)) & " files... Please wait"
+        LblShifting.Visible = True
         ProgBar.Visible = True
         ProgBar.Minimum = 0
         ' The bar runs from 0 to NumFiles - 1, which matches the last value of ii, or stays at 0
@@ -228,18 +228,18 @@ Public Class ECMain
                     End Select
 
                     If Flg_SaveData = 0 Then
-                        InputMsg = InputMsg & Trim(SaveFileName(ii)) + vbCrLf
+                        ResultMsg = ResultMsg & Trim(SaveFileName(ii)) + vbCrLf
                     ElseIf Flg_SaveData = 2 Then
-                        InputMsg = InputMsg & ("Same file name exists, Skipped") & vbCrLf
+                        ResultMsg = ResultMsg & ("Same file name exists, Skipped") & vbCrLf
                     Else
-                        InputMsg = InputMsg & ("Can Not Save a File") & vbCrLf
+                        ResultMsg = ResultMsg & ("Can Not Save a File") & vbCrLf
                     End If
 
                 Else
-                    InputMsg = InputMsg & ("Energy shift error") & vbCrLf
+                    ResultMsg = ResultMsg & ("Energy shift error") & vbCrLf
                 End If
             Else
-                InputMsg = InputMsg & ("Can not Read Data") & vbCrLf
+                ResultMsg = ResultMsg & ("Can not Read Data") & vbCrLf
             End If
 
             ProgBar.Value = ii
@@ -247,7 +247,7 @@ Public Class ECMain
         Next ii
 
 
-        TbSaveFileNames.Text = InputMsg
+        TbSaveFileNames.Text = ResultMsg
         Array.Clear(Energy, 0, 8912)
         Array.Clear(Cal_Energy, 0, 8912)
         Array.Clear(Mt, 0, 8912)
@@ -258,7 +258,7 @@ Public Class ECMain
         ButAddFiles.Enabled = True
         CBoverwrite.Enabled = True
 
-        LblSmoothing.Visible = False
+        LblShifting.Visible = False
         ProgBar.Visible = False
         ButEnergyCalibration.Enabled = True
 
@@ -266,7 +266,7 @@ Public Class ECMain
 
     Private Sub ReadData(ByVal name As String)
 
-        Dim Str As String
+        Dim Ch As String
         Dim i, j, FNum As Integer
         Dim Line As String
         Dim SR As StreamReader
@@ -311,19 +311,18 @@ Public Class ECMain
                 ' A nonzero length counts as True, so blank lines are skipped and not counted in
                 ' DataPoints.
                 If Len(Line) Then
-                    j = 1
 
                     'Energy value and Mt value can not exceed 14 digits
                     For j = 1 To 14 'This loop is to read the line completely
 
-                        Str = Mid(Line, j, 1)
-                        If Str = " " Then
+                        Ch = Mid(Line, j, 1)
+                        If Ch = " " Then
                             ' Assigning text to Double converts it implicitly. Non-numeric text
                             ' throws, the catch at 324 exits, and Flg_ReadData stays 1.
                             Energy(i) = Trim(Mid(Line, 1, j))
                             Mt(i) = (Trim(Mid(Line, j + 1, Len(Line) - j)))
                             Exit For
-                        ElseIf Str = vbTab Then
+                        ElseIf Ch = vbTab Then
                             Energy(i) = Trim(Mid(Line, 1, j))
                             Mt(i) = (Trim(Mid(Line, j + 1, Len(Line) - j)))
                             Exit For
@@ -408,16 +407,13 @@ Public Class ECMain
     Private Sub SaveDataToOtherFolder(ByVal name As String, ByVal Points As Integer, ByRef SaveName As String)
         Dim i As Integer
         Dim FNum As Integer
-        Dim bytelen As Integer
         Dim CH As String
         Dim fname As String
-
-        bytelen = Len(name)
 
         ' Scan backward for the last backslash to get the bare file name, so "C:\d\run1.ex3" gives
         ' "run1.ex3". With no backslash the Sub exits with Flg_SaveData still 1, which is reported
         ' as "Can Not Save a File".
-        For i = bytelen To 1 Step -1
+        For i = Len(name) To 1 Step -1
             CH = Mid(name, i, 1)
             If CH = IO.Path.DirectorySeparatorChar Then
                 fname = Mid(name, i + 1)
@@ -520,7 +516,7 @@ Public Class ECMain
 
     End Sub
     
-    Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub ECMain_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         ' Closing the mutex handle lets a new instance start.
         AppMutex.Close() 'close the Global Mutex one this application ends
         MyClass.Dispose()
