@@ -171,8 +171,7 @@ Public Class SetIntEnergy
         For i = 0 To TotalDataPoints - 1
             ' With "#" before the point, values below 1 print without a leading zero, for example
             ' ".5000000".
-            Dim LineText As String = Format(SetEnergy(i), "#.0000000") & vbCrLf
-            FileText = FileText & LineText
+            FileText = FileText & Format(SetEnergy(i), "#.0000000") & vbCrLf
         Next i
         FileText = FileText & "[EX_END]"
         TbIntEnergySet.Text = FileText
@@ -417,10 +416,10 @@ Public Class SetIntEnergy
         If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Dim WriteFileName As String = SaveFileDialog1.FileName
             ' FreeFile returns an unused file number for the VB file functions.
-            Dim WriteHINum As Integer = FreeFile()
-            FileOpen(WriteHINum, WriteFileName, OpenMode.Output)
+            Dim WriteFileNum As Integer = FreeFile()
+            FileOpen(WriteFileNum, WriteFileName, OpenMode.Output)
             ' Print writes FileText as it is, without adding a line break after [EX_END].
-            Print(WriteHINum, FileText)
+            Print(WriteFileNum, FileText)
             ' FileClose with no arguments closes every file opened with FileOpen.
             FileClose()
         End If

@@ -3,12 +3,9 @@ Option Explicit On
 Imports System
 Imports System.IO
 Imports System.Math
-Imports WindowsApplication1.CQConCommon
 
 Partial Public Class QConMain
     Inherits System.Windows.Forms.Form
-#Region "変数定義"
-#End Region
 
 #Region " イベントプロシージャ "
 
@@ -445,7 +442,7 @@ Partial Public Class QConMain
         Me.Close()
     End Sub
 
-    Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub QConMain_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         AppMutex.Close()
         Me.Dispose()
     End Sub

@@ -9,7 +9,7 @@ Partial Public Class QConMain
     ''' lines followed by start, end, method, points and step.
     ''' </summary>
     Private Sub ButReadSmData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButReadSmData.Click
-        Dim FName As String, ha As Integer, InLine As String, ColonS As Integer
+        Dim FName As String, FileNum As Integer, InLine As String, ColonS As Integer
         Dim InstrArry(0 To 16) As String
         ' An empty or no longer existing remembered folder falls back to BL_User_Path, so the
         ' dialog never opens on a missing directory.
@@ -26,12 +26,12 @@ Partial Public Class QConMain
             Try
                 ' FreeFile returns a file number not yet in use, so this handle cannot collide
                 ' with another open file.
-                ha = FreeFile()
-                FileOpen(ha, FName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                FileNum = FreeFile()
+                FileOpen(FileNum, FName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
                 ' LineInput throws at end of file, so a file that ends early lands in the Catch.
                 ' Blocks already read stay on the form.
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ' Only the exact trimmed header text is accepted; anything else is rejected before
                 ' any field is changed.
@@ -40,7 +40,7 @@ Partial Public Class QConMain
                     Exit Sub
                 End If
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 ' Keeps the trimmed text after the last colon. For "Points: 7", FindColon gives 7,
@@ -55,25 +55,25 @@ Partial Public Class QConMain
                 ' These first two lines of the block are read only to move past them; their
                 ' content is not checked.
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothSt1.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothEd1.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -87,13 +87,13 @@ Partial Public Class QConMain
                     Exit Sub
                 End If
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 CBSmoothPoints1.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -106,25 +106,25 @@ Partial Public Class QConMain
                 ' Same layout as block 1: two ignored lines, then start, end, method, points and
                 ' step.
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothSt2.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothEd2.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -136,13 +136,13 @@ Partial Public Class QConMain
                     Exit Sub
                 End If
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 CBSmoothPoints2.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -151,25 +151,25 @@ Partial Public Class QConMain
                 If CBSmoothBlock.SelectedIndex = 1 Then Exit Sub
 
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothSt3.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothEd3.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -181,13 +181,13 @@ Partial Public Class QConMain
                     Exit Sub
                 End If
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 CBSmoothPoints3.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -196,25 +196,25 @@ Partial Public Class QConMain
                 If CBSmoothBlock.SelectedIndex = 2 Then Exit Sub
 
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothSt4.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 TBSmoothEd4.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -226,13 +226,13 @@ Partial Public Class QConMain
                     Exit Sub
                 End If
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
                 CBSmoothPoints4.Text = InstrArry(0)
                 Do
-                    InLine = LineInput(ha)
+                    InLine = LineInput(FileNum)
                 Loop While Len(Trim(InLine)) = 0
                 ColonS = FindColon(InLine)
                 InstrArry(0) = Trim(Mid(InLine, ColonS + 1, Len(Trim(InLine))))
@@ -259,13 +259,13 @@ Partial Public Class QConMain
     ''' "a:b:c" the result is 4.
     ''' </summary>
     Private Function FindColon(ByVal instr As String) As Integer
-        Dim ha As Integer
+        Dim i As Integer
         FindColon = 0
-        For ha = 1 To Len(instr)
+        For i = 1 To Len(instr)
             ' The loop does not stop at a match, so a later colon overrides an earlier one and
             ' values containing colons are cut after their last colon.
-            If Mid(instr, ha, 1) = ":" Then FindColon = ha
-        Next ha
+            If Mid(instr, i, 1) = ":" Then FindColon = i
+        Next i
     End Function
 
     ''' <summary>

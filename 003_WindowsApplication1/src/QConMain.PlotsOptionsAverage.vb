@@ -573,7 +573,7 @@ Partial Public Class QConMain
         Next i
     End Function
 
-    Private Sub RButfluo_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RButFluo.CheckedChanged
+    Private Sub RButFluo_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RButFluo.CheckedChanged
         ' While Flg_Read is 1, changing the button does not recalculate, redraw or clear anything.
         If Flg_Read = 1 Then Exit Sub
         If RButFluo.Checked = True Then

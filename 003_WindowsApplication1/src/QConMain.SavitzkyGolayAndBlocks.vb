@@ -391,12 +391,6 @@ Partial Public Class QConMain
 
     End Sub
 
-
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-    End Sub
-
-
     ''' <summary>
     ''' SelectedIndex 0 to 3 selects one to four energy blocks. Blocks up to that count are enabled
     ''' and the rest are disabled. An index of -1 matches no case and leaves the blocks as they

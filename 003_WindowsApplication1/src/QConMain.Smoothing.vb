@@ -1,7 +1,3 @@
-Imports System.ComponentModel.BackgroundWorker
-Imports System.Array
-
-
 Partial Public Class QConMain
     Inherits System.Windows.Forms.Form
 
@@ -390,14 +386,14 @@ Partial Public Class QConMain
             Mt_Smooth(b) = Mt_Smooth_Block1(b)
             b = b + 1
             ' Reaching the end of the data skips the remaining blocks.
-            If b = DataPoints Then GoTo L6
+            If b = DataPoints Then GoTo EndMtSplice
         Loop
 
         '3. Block2
         If CBSmoothBlock.SelectedIndex = 0 Then
-            GoTo L6
+            GoTo EndMtSplice
         End If
-L1:     Do
+        Do
             ' Each later block picks up at the index where the previous one stopped and runs to
             ' its own end energy. So a gap between EE1 and SE2 takes block 2's values, and an
             ' overlap goes to block 1.
@@ -406,35 +402,35 @@ L1:     Do
             End If
             Mt_Smooth(b) = Mt_Smooth_Block2(b)
             b = b + 1
-            If b = DataPoints Then GoTo L6
+            If b = DataPoints Then GoTo EndMtSplice
         Loop
 
         '4. Block3
         If CBSmoothBlock.SelectedIndex = 1 Then
-            GoTo L6
+            GoTo EndMtSplice
         End If
-L2:     Do
+        Do
             If EE3 <= Energy(b) Then
                 Exit Do
             End If
             Mt_Smooth(b) = Mt_Smooth_Block3(b)
             b = b + 1
-            If b = DataPoints Then GoTo L6
+            If b = DataPoints Then GoTo EndMtSplice
         Loop
 
         '5. Block4
-        If CBSmoothBlock.SelectedIndex = 2 Then GoTo L6
+        If CBSmoothBlock.SelectedIndex = 2 Then GoTo EndMtSplice
 
-L3:     Do
+        Do
             If EE4 <= Energy(b) Then
                 Exit Do
             End If
             Mt_Smooth(b) = Mt_Smooth_Block4(b)
             b = b + 1
-            If b = DataPoints Then GoTo L6
+            If b = DataPoints Then GoTo EndMtSplice
         Loop
 
-L6:     'I0
+EndMtSplice: 'I0
         If Flg_FileFormat = 0 Then
             For f = 0 To DataPoints - 1
                 I0_cps_Smooth(f) = I0_cps(f)
@@ -457,49 +453,49 @@ L6:     'I0
                 End If
                 I0_cps_Smooth(b) = I0_cps_Smooth_Block1(b)
                 b = b + 1
-                If b = DataPoints Then GoTo L11
+                If b = DataPoints Then GoTo EndI0Splice
             Loop
 
             '3. Block2
             If CBSmoothBlock.SelectedIndex = 0 Then
-                GoTo L11
+                GoTo EndI0Splice
             End If
 
-L7:         Do
+            Do
                 If EE2 <= Energy(b) Then
                     Exit Do
                 End If
                 I0_cps_Smooth(b) = I0_cps_Smooth_Block2(b)
                 b = b + 1
-                If b = DataPoints Then GoTo L11
+                If b = DataPoints Then GoTo EndI0Splice
             Loop
 
             '4. Block3
             If CBSmoothBlock.SelectedIndex = 1 Then
-                GoTo L11
+                GoTo EndI0Splice
             End If
 
-L8:         Do
+            Do
                 If EE3 <= Energy(b) Then
                     Exit Do
                 End If
                 I0_cps_Smooth(b) = I0_cps_Smooth_Block3(b)
                 b = b + 1
-                If b = DataPoints Then GoTo L11
+                If b = DataPoints Then GoTo EndI0Splice
             Loop
 
             '5. Block4
-            If CBSmoothBlock.SelectedIndex = 2 Then GoTo L11
-L9:         Do
+            If CBSmoothBlock.SelectedIndex = 2 Then GoTo EndI0Splice
+            Do
                 If EE4 <= Energy(b) Then
                     Exit Do
                 End If
                 I0_cps_Smooth(b) = I0_cps_Smooth_Block4(b)
                 b = b + 1
-                If b = DataPoints Then GoTo L11
+                If b = DataPoints Then GoTo EndI0Splice
             Loop
 
-L11:        b = 0
+EndI0Splice: b = 0
             For f = 0 To DataPoints - 1
                 ' Converts the count rate back to counts per point; for example, 1000 cps over a
                 ' 0.5 s dwell gives 500.

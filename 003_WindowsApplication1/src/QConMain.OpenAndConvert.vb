@@ -5,7 +5,7 @@ Partial Public Class QConMain
 
     Private Shared AppName As String = "MutexSampleApp"
 
-    Private Sub QFConMain_load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub QConMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Create an object to reference the system mutex.
         AppMutex = New System.Threading.Mutex(False, AppName)
@@ -217,6 +217,7 @@ Partial Public Class QConMain
     Private Sub ReadRawData(ByVal name As String)
         'Voigt100 Data file
         Dim FileNum As Integer
+        Dim DataNum As Integer
         Dim Inputdata As String
         Dim fileReader As System.IO.StreamReader
 
@@ -226,8 +227,7 @@ Partial Public Class QConMain
         FileOpen(FileNum, name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 
         'goto line 1
-        Dim FileN As String = PublicVariable.ReadFileName
-        fileReader = New System.IO.StreamReader(FileN)
+        fileReader = New System.IO.StreamReader(PublicVariable.ReadFileName)
 
         'goto line 2
         Inputdata = fileReader.ReadLine
@@ -322,22 +322,21 @@ Partial Public Class QConMain
         End If
 
 
-        ' FileNum is reused here as the data-point counter.
-        FileNum = 0
+        DataNum = 0
         Try
             Do While True
                 If Len(Inputdata) <> 0 Then
-                    Angle_Cal(FileNum) = Trim(Mid(Inputdata, 1, 10))
-                    Angle_Obs(FileNum) = Trim(Mid(Inputdata, 11, 10))
-                    DwellTime(FileNum) = Trim(Mid(Inputdata, 21, 10))
-                    I0(FileNum) = Trim(Mid(Inputdata, 31, 10))
-                    It(FileNum) = Trim(Mid(Inputdata, 41, 10))
+                    Angle_Cal(DataNum) = Trim(Mid(Inputdata, 1, 10))
+                    Angle_Obs(DataNum) = Trim(Mid(Inputdata, 11, 10))
+                    DwellTime(DataNum) = Trim(Mid(Inputdata, 21, 10))
+                    I0(DataNum) = Trim(Mid(Inputdata, 31, 10))
+                    It(DataNum) = Trim(Mid(Inputdata, 41, 10))
                     ' Counts are divided by dwell time to give rates. A non-numeric field throws
                     ' into the Catch, which abandons the whole file and leaves Flg_FileRead at 1.
-                    I0_cps(FileNum) = I0(FileNum) / DwellTime(FileNum)
-                    It_cps(FileNum) = It(FileNum) / DwellTime(FileNum)
+                    I0_cps(DataNum) = I0(DataNum) / DwellTime(DataNum)
+                    It_cps(DataNum) = It(DataNum) / DwellTime(DataNum)
 
-                    FileNum = FileNum + 1
+                    DataNum = DataNum + 1
                 End If
 
                 ' Reading stops at physical end of file or at a line holding only Chr(26), the
@@ -364,7 +363,7 @@ Partial Public Class QConMain
 
         ' DataPoints is set only after the whole file has parsed. CalcEnergy and CalcMt loop up to
         ' it, and CalcMt uses the Flg_DetectionMode set from the header above.
-        DataPoints = FileNum
+        DataPoints = DataNum
         CalcEnergy()
         CalcMt()
         Flg_FileRead = 0 ' end Reading
@@ -380,7 +379,7 @@ Partial Public Class QConMain
 
         Dim FileNum As Integer
         Dim DataNum As Integer
-        Dim SpaceP, k, colLen As Integer
+        Dim k As Integer
         Dim Inputdata, Ch As String
 
 
@@ -410,14 +409,12 @@ Partial Public Class QConMain
             Inputdata = Trim(LineInput(FileNum))
             Do
                 If Len(Inputdata) <> 0 Then
-                    SpaceP = 1
                     ' Energy and absorption are split at the first space or tab within the first
                     ' 14 characters. If there is none, the first 14 characters are taken as
                     ' energy. For "8979.5 0.123" the space is at position 7, giving energy
                     ' "8979.5" and absorption "0.123".
                     For k = 1 To 14
-                        colLen = 1
-                        Ch = Mid(Inputdata, k, colLen)
+                        Ch = Mid(Inputdata, k, 1)
                         If Ch = " " Then
                             Energy(DataNum) = Trim(Mid(Inputdata, 1, k))
                             Mt(DataNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
@@ -455,7 +452,8 @@ Partial Public Class QConMain
     ''' </summary>
     Private Sub ReadMtData(ByVal name As String)
         Dim FileNum As Integer
-        Dim SpaceP, k, colLen As Integer
+        Dim DataNum As Integer
+        Dim k As Integer
         Dim Inputdata, Ch As String
 
         Try
@@ -470,30 +468,28 @@ Partial Public Class QConMain
         Dim fileReader As StreamReader
         fileReader = New System.IO.StreamReader(name)
 
-        FileNum = 0
+        DataNum = 0
         Inputdata = Trim(fileReader.ReadLine)
         Try
             Do While True
                 If Len(Inputdata) <> 0 Then
-                    SpaceP = 1
                     For k = 1 To 14
-                        colLen = 1
-                        Ch = Mid(Inputdata, k, colLen)
+                        Ch = Mid(Inputdata, k, 1)
                         If Ch = " " Then
-                            Energy(FileNum) = Trim(Mid(Inputdata, 1, k))
-                            Mt(FileNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
+                            Energy(DataNum) = Trim(Mid(Inputdata, 1, k))
+                            Mt(DataNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
                             Exit For
                         ElseIf Ch = Chr(9) Then
-                            Energy(FileNum) = Trim(Mid(Inputdata, 1, k))
-                            Mt(FileNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
+                            Energy(DataNum) = Trim(Mid(Inputdata, 1, k))
+                            Mt(DataNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
                             Exit For
                         ElseIf k = 14 Then
-                            Energy(FileNum) = Trim(Mid(Inputdata, 1, 14))
-                            Mt(FileNum) = Trim(Mid(Inputdata, 15, Len(Inputdata) - 14))
+                            Energy(DataNum) = Trim(Mid(Inputdata, 1, 14))
+                            Mt(DataNum) = Trim(Mid(Inputdata, 15, Len(Inputdata) - 14))
                             Exit For
                         End If
                     Next k
-                    FileNum = FileNum + 1
+                    DataNum = DataNum + 1
                 End If
                 If fileReader.Peek() < 0 Then
                     Exit Do
@@ -512,7 +508,7 @@ Partial Public Class QConMain
         fileReader.Close()
         FileClose()
 
-        DataPoints = FileNum
+        DataPoints = DataNum
         Flg_FileRead = 0 ' end Reading
 
     End Sub

@@ -1,7 +1,6 @@
 Imports System
 Imports Microsoft.VisualBasic
 Imports System.IO
-Imports System.Windows.Forms.Application
 Partial Public Class QConMain
     Inherits System.Windows.Forms.Form
 
@@ -230,7 +229,7 @@ Partial Public Class QConMain
     Private Sub CBSmoothPoints3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBSmoothPoints3.SelectedIndexChanged
         ButSaveSmData.Enabled = False
     End Sub
-    Private Sub CBSmoothPoint4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBSmoothPoints4.SelectedIndexChanged
+    Private Sub CBSmoothPoints4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBSmoothPoints4.SelectedIndexChanged
         ButSaveSmData.Enabled = False
 
     End Sub
@@ -418,15 +417,13 @@ Partial Public Class QConMain
                 ' edge combo text.
                 Call CreatEx3Header(Trim(CBAbsAtom.Text), Trim(CBEdge.Text))
 
-                Dim s_AllDatatemp As String
                 Dim FileNum As Integer
-                s_AllDatatemp = Ex3_Header
 
                 FileNum = FreeFile()
                 FileOpen(FileNum, SaveFileName, OpenMode.Output)
                 ' This uses Print, not PrintLine, because Ex3_Header already ends in vbCrLf. The
                 ' next PrintLine then gives one blank line before [EX_BEGIN].
-                Print(FileNum, s_AllDatatemp)
+                Print(FileNum, Ex3_Header)
                 PrintLine(FileNum)
                 PrintLine(FileNum, "[EX_BEGIN]")
                 ' When DataPoints is zero, the header and both markers are still written, with no

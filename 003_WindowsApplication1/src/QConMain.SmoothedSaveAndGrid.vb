@@ -8,8 +8,7 @@ Partial Public Class QConMain
     ''' rebuilds the default name and shows the dialog again.
     ''' </summary>
     Private Sub SmoothFileSaveStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SmoothFileSaveStripButton1.Click, SmoothedFileSaveToolStripMenuItem.Click
-        Dim SaveIndex, FileNum As Integer
-        Dim Ex3FileName As String
+        Dim SaveIndex As Integer
         If PublicVariable.Cur_Path_Param = "" Then PublicVariable.Cur_Path_Param = PublicVariable.BL_User_Path
         If Not Directory.Exists(PublicVariable.Cur_Path_Param) Then PublicVariable.Cur_Path_Param = PublicVariable.BL_User_Path
         Select Case (Flg_SaveFileFormat)
@@ -68,7 +67,6 @@ Partial Public Class QConMain
                         SaveIndex = FreeFile()
                         FileOpen(SaveIndex, PublicVariable.SaveFileName, OpenMode.Output)
                         Dim co As Integer
-                        co = 0
                         'write pf file header
                         For co = 0 To 4
                             PrintLine(SaveIndex, PF_Header(co))
@@ -294,7 +292,6 @@ Partial Public Class QConMain
     End Sub
 
     Private Sub ButReadIntFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButReadIntFile.Click
-        Dim TempStr As String, LoadIndex, FileNum As Integer
         If PublicVariable.Cur_Path_Param = "" Then PublicVariable.Cur_Path_Param = PublicVariable.BL_User_Path
         If Not Directory.Exists(PublicVariable.Cur_Path_Param) Then PublicVariable.Cur_Path_Param = PublicVariable.BL_User_Path
 
@@ -337,12 +334,11 @@ Partial Public Class QConMain
     ''' non-blank line is used.
     ''' </summary>
     Private Sub ReadEnergyIntFile(ByVal FName As String)
-        Dim aa, bb As Integer, TempStr, TempStt As String
+        Dim aa, bb As Integer, TempStr, Ch As String
         Dim FileNum As Integer      'define file index number
         FileNum = FreeFile()        'set fileindex
         FileOpen(FileNum, FName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)  'open file
         aa = 0
-        Dim AA_STR As String
         Dim LOOPC As Integer
         LOOPC = 0
         Try
@@ -370,19 +366,18 @@ Partial Public Class QConMain
             TempStr = Trim(LineInput(FileNum))
             Do      ' read data
                 If Len(TempStr) Then    ' filter blank line
-                    bb = 1                  ' bb: index for tempst
                     For bb = 1 To 14
                         ' The energy is the text before the first space or tab within the first 14
                         ' characters, or the first 14 characters when neither appears. For
                         ' "8979.50000000   1.23", the space at position 14 gives "8979.50000000".
-                        TempStt = Mid$(TempStr, bb, 1)  ' find the "space" or "tab" to filter the data
-                        If TempStt = " " Then
+                        Ch = Mid$(TempStr, bb, 1)  ' find the "space" or "tab" to filter the data
+                        If Ch = " " Then
                             ' The string is converted to Double on assignment. Non-numeric text, a
                             ' missing "[EX_END]", or more lines than IntEnergy can hold all throw
                             ' and end in the "Illegal File Format" message.
                             PublicVariable.IntEnergy(aa) = Trim(Mid$(TempStr, 1, bb))
                             Exit For
-                        ElseIf TempStt = vbTab Then
+                        ElseIf Ch = vbTab Then
                             PublicVariable.IntEnergy(aa) = Trim(Mid$(TempStr, 1, bb))
                             Exit For
                         ElseIf bb = 14 Then
@@ -428,7 +423,7 @@ Partial Public Class QConMain
     ''' parsed the same way as in ReadEnergyIntFile.
     ''' </summary>
     Private Sub ReadEnergyIntMtFile(ByVal FName As String)
-        Dim aa, FileNum, bb As Integer, TempStt, TempStr As String
+        Dim aa, FileNum, bb As Integer, Ch, TempStr As String
         Try
             FileNum = FreeFile()        'set fileindex
             FileOpen(FileNum, FName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)  'open file
@@ -445,13 +440,12 @@ Partial Public Class QConMain
         Try
             Do                                  ' read data
                 If Len(TempStr) Then    ' filter blank line
-                    bb = 1
                     For bb = 1 To 14
-                        TempStt = Mid$(TempStr, bb, 1)  ' find the "space" or "tab" to filter the data
-                        If TempStt = " " Then
+                        Ch = Mid$(TempStr, bb, 1)  ' find the "space" or "tab" to filter the data
+                        If Ch = " " Then
                             PublicVariable.IntEnergy(aa) = Trim(Mid$(TempStr, 1, bb))
                             Exit For
-                        ElseIf TempStt = vbTab Then
+                        ElseIf Ch = vbTab Then
                             PublicVariable.IntEnergy(aa) = Trim(Mid$(TempStr, 1, bb))
                             Exit For
                         ElseIf bb = 14 Then

@@ -1,5 +1,0 @@
-Partial Public Class QConMain
-    Inherits System.Windows.Forms.Form
-
-
-End Class
