@@ -1,14 +1,6 @@
 Partial Public Class MDSmooth
     Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-#Region "SmoothingParameters"
-#Region "Flag for Smoothing"
-#End Region
-#End Region
-
-#End Region
-
 #Region "Functions"
     ''' <summary>
     ''' Reads the start and end energy of each block the combo box selects. Block n uses TBSmoothStn
@@ -204,15 +196,15 @@ Partial Public Class MDSmooth
     ''' <summary>
     ''' Accepts the range when it overlaps the span from MinEnergy() to MaxEnergy(). Touching an
     ''' edge does not count: with data from 100 to 200, a range of 50 to 100 or 200 to 250 is
-    ''' rejected, and 50 to 101 is accepted. MimE is not compared with MaxE here.
+    ''' rejected, and 50 to 101 is accepted. MinE is not compared with MaxE here.
     ''' </summary>
-    Private Sub CheckSmoothingArea(ByVal MimE As Double, ByVal MaxE As Double)
+    Private Sub CheckSmoothingArea(ByVal MinE As Double, ByVal MaxE As Double)
 
         ' Either early exit leaves Flg_CheckSmoothArea unchanged, so only an overlapping range
         ' clears it.
         If MaxE <= MinEnergy() Then
             Exit Sub
-        ElseIf MimE >= MaxEnergy() Then
+        ElseIf MinE >= MaxEnergy() Then
             Exit Sub
         End If
 

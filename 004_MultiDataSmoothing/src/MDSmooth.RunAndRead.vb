@@ -1,22 +1,10 @@
-'MDSmooth.vb
 Option Strict Off
 
 Imports System.IO
-Imports System.Runtime.InteropServices
 
 
 Partial Public Class MDSmooth
     Inherits System.Windows.Forms.Form
-
-#Region "Variables"
-
-    'EX3 data
-
-
-
-
-
-#End Region
 
 #Region "Event"
 
@@ -36,43 +24,42 @@ Partial Public Class MDSmooth
 
         Dim ConvertMessage As String
 
-        Dim SmoothingAreaMax As Double
-        Dim SmoothingAreaMin As Double
-        Dim SmoothingArea1Min As Double
-        Dim SmoothingArea1Max As Double
-        Dim SmoothingArea2Min As Double
-        Dim SmoothingArea2Max As Double
-        Dim SmoothingArea3Min As Double
-        Dim SmoothingArea3Max As Double
-        Dim SmoothingArea4Min As Double
-        Dim SmoothingArea4Max As Double
+        Dim SmoothingAreaStart As Double
+        Dim SmoothingAreaEnd As Double
+        Dim SmoothingArea1End As Double
+        Dim SmoothingArea1Start As Double
+        Dim SmoothingArea2End As Double
+        Dim SmoothingArea2Start As Double
+        Dim SmoothingArea3End As Double
+        Dim SmoothingArea3Start As Double
+        Dim SmoothingArea4End As Double
+        Dim SmoothingArea4Start As Double
         Dim SmoothingBlocks As Integer
         ' Set to 1 before the call so it works as a failure marker: only SetSmoothingBlock
         ' clearing it to 0 lets the run continue, so any early exit inside it ends up jumping to
         ' DataSmoothingSkip.
         Flg_SetSmoothBlocks = 1
-        SetSmoothingBlock(SmoothingArea1Max, SmoothingArea1Min, SmoothingArea2Max, SmoothingArea2Min, SmoothingArea3Max, SmoothingArea3Min, SmoothingArea4Max, SmoothingArea4Min, SmoothingBlocks)
+        SetSmoothingBlock(SmoothingArea1Start, SmoothingArea1End, SmoothingArea2Start, SmoothingArea2End, SmoothingArea3Start, SmoothingArea3End, SmoothingArea4Start, SmoothingArea4End, SmoothingBlocks)
 
         If (Flg_SetSmoothBlocks = 1) Then
             GoTo DataSmoothingSkip
         End If
 
-        ' The overall check range runs from block 1's maximum down to the last block's minimum,
-        ' which assumes block 1 holds the highest maximum and the last block the lowest minimum;
-        ' e.g. blocks 7200–7100 and 7100–7000 give 7000–7200.
+        ' The overall check range runs from block 1's start to the last block's end, which assumes
+        ' the blocks are in ascending order; e.g. blocks 7000–7100 and 7100–7200 give 7000–7200.
         Select Case SmoothingBlocks
             Case 1
-                SmoothingAreaMax = SmoothingArea1Max
-                SmoothingAreaMin = SmoothingArea1Min
+                SmoothingAreaStart = SmoothingArea1Start
+                SmoothingAreaEnd = SmoothingArea1End
             Case 2
-                SmoothingAreaMax = SmoothingArea1Max
-                SmoothingAreaMin = SmoothingArea2Min
+                SmoothingAreaStart = SmoothingArea1Start
+                SmoothingAreaEnd = SmoothingArea2End
             Case 3
-                SmoothingAreaMax = SmoothingArea1Max
-                SmoothingAreaMin = SmoothingArea3Min
+                SmoothingAreaStart = SmoothingArea1Start
+                SmoothingAreaEnd = SmoothingArea3End
             Case 4
-                SmoothingAreaMax = SmoothingArea1Max
-                SmoothingAreaMin = SmoothingArea4Min
+                SmoothingAreaStart = SmoothingArea1Start
+                SmoothingAreaEnd = SmoothingArea4End
         End Select
 
 
@@ -171,11 +158,11 @@ Partial Public Class MDSmooth
 
             If Flg_ReadData = 0 Then
 
-                CheckSmoothingArea(SmoothingAreaMax, SmoothingAreaMin)
+                CheckSmoothingArea(SmoothingAreaStart, SmoothingAreaEnd)
 
                 If Flg_CheckSmoothArea = 0 Then
-                    DoSmoothing(SmoothingArea1Max, SmoothingArea1Min, SmoothingArea2Max, SmoothingArea2Min, SmoothingArea3Max, _
-                                     SmoothingArea3Min, SmoothingArea4Max, SmoothingArea4Min, SmoothingBlocks)
+                    DoSmoothing(SmoothingArea1Start, SmoothingArea1End, SmoothingArea2Start, SmoothingArea2End, SmoothingArea3Start, _
+                                     SmoothingArea3End, SmoothingArea4Start, SmoothingArea4End, SmoothingBlocks)
                     If Flg_DoSmoothing = 0 Then
 
                         Select Case Flg_SaveFolder
@@ -446,10 +433,10 @@ DataSmoothingSkip:
 
     Private Sub ReadData(ByVal name As String)
 
-        Dim ExAt As String
+        Dim Ch As String
         Dim FileN As Integer
         Dim DataRecord As Integer
-        Dim DataLength As Integer
+        Dim Column As Integer
         Dim LineData As String
         Dim LineReader As StreamReader
 
@@ -484,26 +471,25 @@ DataSmoothingSkip:
         Try
             Do
                 If Len(LineData) <> 0 Then
-                    DataLength = 1
                     ' The first space or tab within the first 14 characters splits energy from Mt,
                     ' e.g. "7112.5 0.834" gives 7112.5 and 0.834; with no separator, the first 14
                     ' characters are taken as energy.
-                    For DataLength = 1 To 14
-                        ExAt = Mid(LineData, DataLength, 1)
-                        If ExAt = " " Then
-                            Energy(DataRecord) = Trim(Mid(LineData, 1, DataLength))
-                            Mt(DataRecord) = Trim(Mid(LineData, DataLength + 1, Len(LineData) - DataLength))
+                    For Column = 1 To 14
+                        Ch = Mid(LineData, Column, 1)
+                        If Ch = " " Then
+                            Energy(DataRecord) = Trim(Mid(LineData, 1, Column))
+                            Mt(DataRecord) = Trim(Mid(LineData, Column + 1, Len(LineData) - Column))
                             Exit For
-                        ElseIf ExAt = ControlChars.Tab Then
-                            Energy(DataRecord) = Trim(Mid(LineData, 1, DataLength))
-                            Mt(DataRecord) = Trim(Mid(LineData, DataLength + 1, Len(LineData) - DataLength))
+                        ElseIf Ch = ControlChars.Tab Then
+                            Energy(DataRecord) = Trim(Mid(LineData, 1, Column))
+                            Mt(DataRecord) = Trim(Mid(LineData, Column + 1, Len(LineData) - Column))
                             Exit For
-                        ElseIf DataLength = 14 Then
+                        ElseIf Column = 14 Then
                             Energy(DataRecord) = Trim(Mid(LineData, 1, 14))
                             Mt(DataRecord) = Trim(Mid(LineData, 15, Len(LineData) - 14))
                             Exit For
                         End If
-                    Next DataLength
+                    Next Column
 
                     DataRecord = DataRecord + 1
                 End If
@@ -536,10 +522,10 @@ DataSmoothingSkip:
 
     Private Sub ReadMtData(ByVal name As String)
 
-        Dim ExAt As String
+        Dim Ch As String
         Dim FileN As Integer
         Dim DataRecord As Integer
-        Dim DataLength As Integer
+        Dim Column As Integer
         Dim LineData As String
         Dim LineReader As StreamReader
 
@@ -562,23 +548,22 @@ DataSmoothingSkip:
         Try
             Do
                 If Len(LineData) <> 0 Then
-                    DataLength = 1
-                    For DataLength = 1 To 14
-                        ExAt = Mid(LineData, DataLength, 1)
-                        If ExAt = " " Then
-                            Energy(DataRecord) = Trim(Mid(LineData, 1, DataLength))
-                            Mt(DataRecord) = Trim(Mid(LineData, DataLength + 1, Len(LineData) - DataLength))
+                    For Column = 1 To 14
+                        Ch = Mid(LineData, Column, 1)
+                        If Ch = " " Then
+                            Energy(DataRecord) = Trim(Mid(LineData, 1, Column))
+                            Mt(DataRecord) = Trim(Mid(LineData, Column + 1, Len(LineData) - Column))
                             Exit For
-                        ElseIf ExAt = ControlChars.Tab Then
-                            Energy(DataRecord) = Trim(Mid(LineData, 1, DataLength))
-                            Mt(DataRecord) = Trim(Mid(LineData, DataLength + 1, Len(LineData) - DataLength))
+                        ElseIf Ch = ControlChars.Tab Then
+                            Energy(DataRecord) = Trim(Mid(LineData, 1, Column))
+                            Mt(DataRecord) = Trim(Mid(LineData, Column + 1, Len(LineData) - Column))
                             Exit For
-                        ElseIf DataLength = 14 Then
+                        ElseIf Column = 14 Then
                             Energy(DataRecord) = Trim(Mid(LineData, 1, 14))
                             Mt(DataRecord) = Trim(Mid(LineData, 15, Len(LineData) - 14))
                             Exit For
                         End If
-                    Next DataLength
+                    Next Column
 
                     DataRecord = DataRecord + 1
                 End If

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Threading
 Imports MultiDataSmoothing.PublicVariable
-Imports MultiDataSmoothing.PublicSubroutine
 Partial Public Class MDSmooth
     Inherits System.Windows.Forms.Form
 
@@ -163,24 +162,17 @@ Partial Public Class MDSmooth
                     Array.Clear(ReadFileName, 0, 1000)
                     Array.Clear(SaveFileName, 0, 1000)
                     nn = 0
-                    For Each FilePath As String In fd.FileNames
-                        File_Name = FilePath
+                    For Each File_Name In fd.FileNames
                         ' With the "all files" filter, any extension can arrive here. Known output
                         ' or other formats (.ex3, .rex, .intp, .qc, .sm, .mt) are skipped without
                         ' a message. A .qd file gets flag 0 and any other file gets flag 1.
                         If Strings.Right(Trim(File_Name), 4) = ".ex3" Then
                             ' nn is left unchanged, so the file is not added.
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 4) = ".rex" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 5) = ".intp" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".qc" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".sm" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".mt" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".qd" Then
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 0 : nn = nn + 1
                         Else
@@ -219,8 +211,7 @@ Partial Public Class MDSmooth
                     Array.Clear(ReadFileName, 0, 1000)
                     Array.Clear(SaveFileName, 0, 1000)
                     nn = 0
-                    For Each FilePath As String In fd.FileNames
-                        File_Name = FilePath
+                    For Each File_Name In fd.FileNames
                         ' The dialog filter can be bypassed by typing a name, so the extension is
                         ' checked again. Names without .ex3 are dropped.
                         If Strings.Right(File_Name, 4) = ".ex3" Then
@@ -251,8 +242,7 @@ Partial Public Class MDSmooth
                     Array.Clear(ReadFileName, 0, 1000)
                     Array.Clear(SaveFileName, 0, 1000)
                     nn = 0
-                    For Each FilePath As String In fd.FileNames
-                        File_Name = FilePath
+                    For Each File_Name In fd.FileNames
                         ' Only names ending in .mt are kept. Other names are dropped without a
                         ' message.
                         If Strings.Right(File_Name, 3) = ".mt" Then
@@ -297,24 +287,17 @@ Partial Public Class MDSmooth
                 If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
                     '
                     nn = NumFiles
-                    For Each FilePath As String In fd.FileNames
+                    For Each File_Name In fd.FileNames
                         If nn = 1000 Then
                             MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit For
                         End If
-                        File_Name = FilePath
                         If Strings.Right(Trim(File_Name), 4) = ".ex3" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 4) = ".rex" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 5) = ".intp" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".qc" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".sm" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".mt" Then
-                            nn = nn
                         ElseIf Strings.Right(Trim(File_Name), 3) = ".qd" Then
                             ReadFileName(nn) = Trim(File_Name) : Flg_qdFile(nn) = 0 : nn = nn + 1
                         Else
@@ -342,12 +325,11 @@ Partial Public Class MDSmooth
                 If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
                     '
                     nn = NumFiles
-                    For Each FilePath As String In fd.FileNames
+                    For Each File_Name In fd.FileNames
                         If nn = 1000 Then
                             MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit For
                         End If
-                        File_Name = FilePath
                         If Strings.Right(File_Name, 4) = ".ex3" Then
                             ReadFileName(nn) = File_Name : nn = nn + 1
                         End If
@@ -372,12 +354,11 @@ Partial Public Class MDSmooth
                 If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
                     '
                     nn = NumFiles
-                    For Each FilePath As String In fd.FileNames
+                    For Each File_Name In fd.FileNames
                         If nn = 1000 Then
                             MessageBox.Show("Can not Convert more than 1000 files at once", "Too many files", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit For
                         End If
-                        File_Name = FilePath
                         If Strings.Right(File_Name, 3) = ".mt" Then
                             ReadFileName(nn) = File_Name : nn = nn + 1
                         End If

@@ -48,17 +48,10 @@ Partial Public Class MDSmooth : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Function cAtoE(ByVal angle As Double) As Double
-        Dim Result As Double
-        Dim SinCalc As Double
-
-        ' Angle is in degrees; at 30 degrees SinCalc is 0.5, so Result is EAfactor /
-        ' BL_Dcryst.
-        SinCalc = Math.Sin(angle / 180 * Math.PI)
-        ' Bragg relation, so energy falls as 2d·sinθ grows. A zero angle or a zero BL_Dcryst
-        ' gives Infinity, not an exception.
-        Result = EAfactor / (2 * BL_Dcryst * SinCalc)
-
-        Return Result
+        ' Angle is in degrees; at 30 degrees the sine is 0.5, so the result is EAfactor /
+        ' BL_Dcryst. Bragg relation, so energy falls as 2d·sinθ grows. A zero angle or a zero
+        ' BL_Dcryst gives Infinity, not an exception.
+        Return EAfactor / (2 * BL_Dcryst * Math.Sin(angle / 180 * Math.PI))
     End Function
 
     ''' <summary>

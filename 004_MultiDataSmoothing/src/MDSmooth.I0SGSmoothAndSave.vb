@@ -312,9 +312,7 @@ Partial Public Class MDSmooth
                              ByVal Flg As Integer, ByRef SaveName As String)
 
         Dim PfFile As Integer
-        Dim PfFileIni As Integer
         Dim Ans As Integer
-        Dim StrArray() As String
         Dim Data As String
         Dim Ch As String
         Dim i As Integer
@@ -425,7 +423,7 @@ Partial Public Class MDSmooth
 
     ''' <summary>
     ''' Writes energy and smoothed Mt as an .ex3 table. Here Points is the number of rows, so Energy
-    ''' and Mt_Smooth need that many entries. For the ST format (2) nothing is written and
+    ''' and Mt_Smooth need that many entries. For the Mt format (2) nothing is written and
     ''' Flg_SaveData keeps its previous value.
     ''' </summary>
     Private Sub SaveExData(ByVal name As String, ByVal Points As Integer, _
@@ -433,7 +431,7 @@ Partial Public Class MDSmooth
 
         Dim Ex3File As Integer
         Dim Ans As Integer
-        Dim Data As String
+        Dim Ch As String
         Dim i As Integer
 
         Select Case PublicVariable.Flg_FileFormat
@@ -446,12 +444,12 @@ Partial Public Class MDSmooth
                         "_" & Microsoft.VisualBasic.Trim(Identifier) & ".ex3"
                     Case 1
                         For i = Microsoft.VisualBasic.Len(name) To 1 Step -1
-                            Data = Microsoft.VisualBasic.Mid(name, i, 1)
-                            If Data = IO.Path.DirectorySeparatorChar Then
+                            Ch = Microsoft.VisualBasic.Mid(name, i, 1)
+                            If Ch = IO.Path.DirectorySeparatorChar Then
                                 Ans = Microsoft.VisualBasic.Len(name)
                                 SaveName = name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".ex3"
                                 Exit For
-                            ElseIf Data = "." Then
+                            ElseIf Ch = "." Then
                                 If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(name), 3) = ".qd" Then
                                     Ans = (i - 1)
                                     SaveName = Microsoft.VisualBasic.Mid(name, 1, Ans) & _
@@ -474,7 +472,7 @@ Partial Public Class MDSmooth
                 SaveName = (Microsoft.VisualBasic.Mid(name, 1, Microsoft.VisualBasic.Len(name) - 4)) & _
                     "_" & Microsoft.VisualBasic.Trim(Identifier) & ".ex3"
 
-            Case 2   'ST Format
+            Case 2   'Mt Format
                 Exit Sub
 
         End Select
@@ -509,7 +507,7 @@ Partial Public Class MDSmooth
         PrintLine(Ex3File)
         ' A blank line followed by "[EX_END]" closes the block.
         PrintLine(Ex3File, "[EX_END]")
-        'Initialize Data
+        'Initialize Ch
         Ex3_Header = ""
         ' Ex3_Header was cleared just above, so it must be set again before the next save.
         Flg_SaveData = 0
@@ -525,7 +523,7 @@ Partial Public Class MDSmooth
                            ByVal Flg As Integer, ByRef SaveName As String)
         Dim MtFile As Integer
         Dim Ans As Integer
-        Dim Data As String
+        Dim Ch As String
         Dim i As Integer
 
 
@@ -539,12 +537,12 @@ Partial Public Class MDSmooth
                         "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
                     Case 1
                         For i = Microsoft.VisualBasic.Len(Name) To 1 Step -1
-                            Data = Microsoft.VisualBasic.Mid(Name, i, 1)
-                            If Data = IO.Path.DirectorySeparatorChar Then
+                            Ch = Microsoft.VisualBasic.Mid(Name, i, 1)
+                            If Ch = IO.Path.DirectorySeparatorChar Then
                                 Ans = Microsoft.VisualBasic.Len(Name)
                                 SaveName = Name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
                                 Exit For
-                            ElseIf Data = "." Then
+                            ElseIf Ch = "." Then
                                 If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(Name), 3) = ".qd" Then
                                     Ans = (i - 1)
                                     SaveName = Microsoft.VisualBasic.Mid(Name, 1, Ans) & _
@@ -565,7 +563,7 @@ Partial Public Class MDSmooth
                 SaveName = (Microsoft.VisualBasic.Mid(Name, 1, Microsoft.VisualBasic.Len(Name) - 4)) & _
                     "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
 
-            Case 2   'ST Format
+            Case 2   'Mt Format
                 SaveName = (Microsoft.VisualBasic.Mid(Name, 1, Microsoft.VisualBasic.Len(Name) - 3)) & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
 
         End Select
@@ -591,7 +589,7 @@ Partial Public Class MDSmooth
 
         FileClose()
 
-        'Initialize Data
+        'Initialize Ch
         Flg_SaveData = 0
     End Sub
 
@@ -602,9 +600,6 @@ Partial Public Class MDSmooth
                          ByVal Flg As Integer, ByRef SaveName As String)
 
         Dim PfFile As Integer
-        Dim PfFileIni As Integer
-        Dim Ans As String
-        Dim StrArray() As String
         Dim Data As String, ShortName As String
         Dim Ch As String
         Dim i As Integer

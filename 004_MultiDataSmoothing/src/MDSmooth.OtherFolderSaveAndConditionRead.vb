@@ -9,17 +9,14 @@ Partial Public Class MDSmooth
     ''' returns without writing and SaveName is left as the caller passed it.
     ''' </summary>
     Private Sub SaveExDataToOtherFolder(ByVal name As String, ByVal Points As Integer, ByVal Flg As Integer, ByRef SaveName As String)
-        Dim len1 As Integer
         Dim i As Integer
         Dim FChar As String
         Dim File_name As String
 
         'ファイル名のみ抜き出す
-        len1 = Len(name)
-        FChar = ""
         ' The scan runs from the end, so the last backslash wins and File_name is everything after
         ' it.
-        For i = len1 To 1 Step -1
+        For i = Len(name) To 1 Step -1
             FChar = Mid(name, i, 1)
             If FChar = IO.Path.DirectorySeparatorChar Then
                 File_name = Mid(name, i + 1)
@@ -39,8 +36,7 @@ Partial Public Class MDSmooth
 
                     Case 1 'The data was inputed from other file
                         'ファイル末端の.cz,.xd等を除く
-                        len1 = Len(File_name)
-                        For i = len1 To 1 Step -1
+                        For i = Len(File_name) To 1 Step -1
                             FChar = Mid(File_name, i, 1)
                             If FChar = "." Then
                                 ' Inside this branch only a ".qd" ending is dropped whole. Any
@@ -86,18 +82,18 @@ Partial Public Class MDSmooth
             End If
         End If
 
-        Dim Path1 As Integer
-        Path1 = FreeFile()
-        FileOpen(Path1, SaveName, OpenMode.Output)
-        Print(Path1, Ex3_Header)
-        PrintLine(Path1)
+        Dim FileNum As Integer
+        FileNum = FreeFile()
+        FileOpen(FileNum, SaveName, OpenMode.Output)
+        Print(FileNum, Ex3_Header)
+        PrintLine(FileNum)
         For i = 0 To Points - 1
             ' Energy and Mt_Smooth must hold at least Points values. TAB(17) starts the second
             ' column at position 17, and both values get eight decimals.
-            PrintLine(Path1, Format(Energy(i), "######.00000000"), TAB(17), Format(Mt_Smooth(i), "0.00000000"))
+            PrintLine(FileNum, Format(Energy(i), "######.00000000"), TAB(17), Format(Mt_Smooth(i), "0.00000000"))
         Next i
-        PrintLine(Path1)
-        PrintLine(Path1, "[EX_END]")
+        PrintLine(FileNum)
+        PrintLine(FileNum, "[EX_END]")
         ' The header is cleared only after a completed write. The skip path above leaves it set.
         Ex3_Header = ""
         Flg_SaveData = 0
@@ -109,15 +105,12 @@ Partial Public Class MDSmooth
     ''' no header or end marker, only the data rows.
     ''' </summary>
     Private Sub SaveMtFileToOtherFolder(ByVal name As String, ByVal Points As Integer, ByVal Flg As Integer, ByRef SaveName As String)
-        Dim len1 As Integer
         Dim i As Integer
         Dim FChar As String
         Dim File_name As String
 
         'ファイル名のみ抜き出す
-        len1 = Len(name)
-        FChar = ""
-        For i = len1 To 1 Step -1
+        For i = Len(name) To 1 Step -1
             FChar = Mid(name, i, 1)
             If FChar = IO.Path.DirectorySeparatorChar Then
                 File_name = Mid(name, i + 1)
@@ -135,8 +128,7 @@ Partial Public Class MDSmooth
 
                     Case 1 'The data was inputed from other file
                         'ファイル末端の.cz,.xd等を除く
-                        len1 = Len(File_name)
-                        For i = len1 To 1 Step -1
+                        For i = Len(File_name) To 1 Step -1
                             FChar = Mid(File_name, i, 1)
                             If FChar = "." Then
                                 If Strings.Right(Trim(File_name), 3) = ".qd" Then
@@ -170,11 +162,11 @@ Partial Public Class MDSmooth
             End If
         End If
 
-        Dim Path1 As Integer
-        Path1 = FreeFile()
-        FileOpen(Path1, SaveName, OpenMode.Output)
+        Dim FileNum As Integer
+        FileNum = FreeFile()
+        FileOpen(FileNum, SaveName, OpenMode.Output)
         For i = 0 To Points - 1
-            PrintLine(Path1, Format(Energy(i), "######.00000000"), TAB(17), Format(Mt_Smooth(i), "0.00000000"))
+            PrintLine(FileNum, Format(Energy(i), "######.00000000"), TAB(17), Format(Mt_Smooth(i), "0.00000000"))
         Next i
         Flg_SaveData = 0
         FileClose()
@@ -204,7 +196,7 @@ Partial Public Class MDSmooth
         Next i
     End Function
 
-    Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub MDSmooth_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         AppMutex.Close()
         Me.Dispose()
     End Sub
@@ -221,19 +213,19 @@ Partial Public Class MDSmooth
         OpenFileDialog1.Filter = "smoothing file(*.sm)|*.sm"
         OpenFileDialog1.InitialDirectory = Cur_Path_Param
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim Path1 As Integer
+            Dim FileNum As Integer
             Dim Instr As String, Instr2 As String
             'File 1
             Instr = OpenFileDialog1.FileName
             Me.Refresh()
 
             Try
-                Path1 = FreeFile()
-                FileOpen(Path1, Instr, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+                FileNum = FreeFile()
+                FileOpen(FileNum, Instr, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
                 ' Blank lines are skipped before every read, so any number of empty lines may
                 ' appear between entries. Reading past the end throws and is caught below.
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 If Trim(Instr) <> "[A Smoothing Condition]" Then
 
@@ -241,7 +233,7 @@ Partial Public Class MDSmooth
                     Exit Sub
                 End If
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 ' FindColon gives the last colon, so the value is everything after it. A line with
                 ' no colon is taken whole.
@@ -253,23 +245,23 @@ Partial Public Class MDSmooth
                 ' Each block begins with two non-blank lines that are skipped. Then come start,
                 ' end, method, points and step, in that order.
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothSt1.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothEd1.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 ' Only these three method texts are accepted. Any other text stops loading, and
@@ -285,12 +277,12 @@ Partial Public Class MDSmooth
                     Exit Sub
                 End If
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothPoints1.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothstep1.Text = Instr2
@@ -301,23 +293,23 @@ Partial Public Class MDSmooth
                 End If
 
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothSt2.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothEd2.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 If Instr2 = "Average" Then
@@ -331,12 +323,12 @@ Partial Public Class MDSmooth
                     Exit Sub
                 End If
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothPoints2.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothstep2.Text = Instr2
@@ -345,23 +337,23 @@ Partial Public Class MDSmooth
                 End If
 
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothSt3.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothEd3.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 If Instr2 = "Average" Then
@@ -375,12 +367,12 @@ Partial Public Class MDSmooth
                     Exit Sub
                 End If
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothPoints3.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothstep3.Text = Instr2
@@ -389,23 +381,23 @@ Partial Public Class MDSmooth
                 End If
 
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothSt4.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 TBSmoothEd4.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 If Instr2 = "Average" Then
@@ -419,12 +411,12 @@ Partial Public Class MDSmooth
                     Exit Sub
                 End If
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothPoints4.Text = Instr2
                 Do
-                    Instr = LineInput(Path1)
+                    Instr = LineInput(FileNum)
                 Loop While Len(Trim(Instr)) = 0
                 Instr2 = Trim(Mid(Instr, FindColon(Instr) + 1, Len(Trim(Instr))))
                 CBSmoothstep4.Text = Instr2

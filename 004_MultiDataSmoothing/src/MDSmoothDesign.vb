@@ -1,4 +1,0 @@
-Partial Class MDSmooth
-    Inherits System.Windows.Forms.Form
-
-End Class
