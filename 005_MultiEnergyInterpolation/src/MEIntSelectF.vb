@@ -1,6 +1,6 @@
 Public Class MEIntSelectF
 
-    Private Sub MDSSelectF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MEIntSelectF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' An unknown flag value falls back to Rex format, as the output and the other selections
         ' fall back to their first choices.

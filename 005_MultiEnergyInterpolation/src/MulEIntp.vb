@@ -590,7 +590,7 @@ Partial Public Class MulEIntp
         ' Loads the interpolation grid from an ex3 or intp file, taking the first value of each
         ' line between "[EX_BEGIN]" and "[EX_END]". Flg_IntFileRead and Flg_ReadIntEnergy become 0
         ' only on success; the caller sets both to 1 beforehand.
-        Dim I As String
+        Dim Ch As String
         Dim FunitInp As Integer = FreeFile()
         FileOpen(FunitInp, FName, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         Dim Index As Integer = 0
@@ -623,18 +623,17 @@ Partial Public Class MulEIntp
         Try
             Do
                 If Len(Str) <> 0 Then
-                    Index2 = 1
                     ' Mid(Str, 1, Index2) includes the separator, and Trim removes it. Unlike
                     ' ReadData, a line holding one value works here, because Mid with length 14
                     ' returns a shorter line whole. Non-numeric text throws on the Double
                     ' conversion. A missing "[EX_END]" makes LineInput read past the end and
                     ' throw. Both show "Illegal File Format".
                     For Index2 = 1 To 14
-                        I = Mid(Str, Index2, 1)
-                        If I = " " Then
+                        Ch = Mid(Str, Index2, 1)
+                        If Ch = " " Then
                             IntEnergy(Index) = Trim(Mid(Str, 1, Index2))
                             Exit For
-                        ElseIf I = vbTab Then
+                        ElseIf Ch = vbTab Then
                             IntEnergy(Index) = Trim(Mid(Str, 1, Index2))
                             Exit For
                         ElseIf Index2 = 14 Then
@@ -663,7 +662,7 @@ Partial Public Class MulEIntp
     'read Energy for Interpolation (mt)
     Private Sub ReadEnergyIntMtFile(ByVal FName As String)
         ' Loads the grid from an mt file: every non-blank line, first value only, with no markers.
-        Dim I As String
+        Dim Ch As String
         Dim FunitInp As Integer
         Dim Index As Integer
         Dim Index2 As Integer
@@ -683,13 +682,12 @@ Partial Public Class MulEIntp
         Try
             Do
                 If Len(Str) <> 0 Then
-                    Index2 = 1
                     For Index2 = 1 To 14
-                        I = Mid(Str, Index2, 1)
-                        If I = " " Then
+                        Ch = Mid(Str, Index2, 1)
+                        If Ch = " " Then
                             IntEnergy(Index) = Trim(Mid(Str, 1, Index2))
                             Exit For
-                        ElseIf I = vbTab Then
+                        ElseIf Ch = vbTab Then
                             IntEnergy(Index) = Trim(Mid(Str, 1, Index2))
                             Exit For
                         ElseIf Index2 = 14 Then
@@ -1077,7 +1075,7 @@ Partial Public Class MulEIntp
         Dim Str As String
         Dim fs As StreamReader
         Dim Index2 As Integer
-        Dim I As String
+        Dim Ch As String
         Try
             FunitInp = FreeFile()                              'Get empty file
             FileOpen(FunitInp, name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)  'open file
@@ -1110,7 +1108,6 @@ Partial Public Class MulEIntp
             ' followed by "[EX_END]" or some other line.
             Do While fs.Peek >= 0
                 If Len(Str) <> 0 Then
-                    Index2 = 1
                     ' Energy is the text up to the first space or tab within the first 14
                     ' characters, and the rest of the line is Mt. Example: "7100.5 0.123" splits
                     ' at column 7 into 7100.5 and 0.123. With no separator in 14 characters the
@@ -1118,12 +1115,12 @@ Partial Public Class MulEIntp
                     ' throws. A single value shorter than 14 characters gives Mid a negative
                     ' length, which also throws.
                     For Index2 = 1 To 14 '14
-                        I = Mid(Str, Index2, 1)
-                        If I = " " Then
+                        Ch = Mid(Str, Index2, 1)
+                        If Ch = " " Then
                             Energy(Index) = Trim(Mid(Str, 1, Index2))
                             Mt(Index) = Trim(Mid(Str, Index2 + 1, Len(Str) - Index2))
                             Exit For
-                        ElseIf I = vbTab Then
+                        ElseIf Ch = vbTab Then
                             Energy(Index) = Trim(Mid(Str, 1, Index2))
                             Mt(Index) = Trim(Mid(Str, Index2 + 1, Len(Str) - Index2))
                             Exit For
@@ -1161,7 +1158,7 @@ Partial Public Class MulEIntp
         Dim Str As String
         Dim fs As StreamReader
         Dim Index2 As Integer
-        Dim I As String
+        Dim Ch As String
         Try
             FunitInp = FreeFile()                           'Get empty file
             FileOpen(FunitInp, name, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)    'openfile
@@ -1177,14 +1174,13 @@ Partial Public Class MulEIntp
         Try
             Do
                 If Len(Str) <> 0 Then
-                    Index2 = 1
                     For Index2 = 1 To 14 '14
-                        I = Mid(Str, Index2, 1)
-                        If I = " " Then
+                        Ch = Mid(Str, Index2, 1)
+                        If Ch = " " Then
                             Energy(Index) = Trim(Mid(Str, 1, Index2))
                             Mt(Index) = Trim(Mid(Str, Index2 + 1, Len(Str) - Index2))
                             Exit For
-                        ElseIf I = vbTab Then
+                        ElseIf Ch = vbTab Then
                             Energy(Index) = Trim(Mid(Str, 1, Index2))
                             Mt(Index) = Trim(Mid(Str, Index2 + 1, Len(Str) - Index2))
                             Exit For
@@ -1235,7 +1231,7 @@ Partial Public Class MulEIntp
     Private Sub NewtonInterpolation()
         Dim Index As Integer
         Dim DiffE As Double
-        Dim DoubleIndex As Integer
+        Dim DataIndex As Integer
         Dim StartPoint As Integer
         Dim EndPoint As Integer
         Dim TempMt(8911) As Double        'Mt for calculation
@@ -1273,134 +1269,134 @@ Partial Public Class MulEIntp
         Try
 
             'Hunting from lower Energy
-            DoubleIndex = StartPoint
-            ' DoubleIndex carries over from one grid point to the next and only moves forward.
+            DataIndex = StartPoint
+            ' DataIndex carries over from one grid point to the next and only moves forward.
             ' IntEnergy must therefore be ascending; a grid energy below its predecessor reuses
             ' the earlier position.
             For Index = 0 To IntDataPoints - 1
-                '   Next DoubleIndex Loop
-                Do While IntEnergy(Index) >= Energy(DoubleIndex)
+                '   Next DataIndex Loop
+                Do While IntEnergy(Index) >= Energy(DataIndex)
                     ' The scan stops at the first measured energy strictly above the grid energy.
                     ' An exact match copies the measured value instead, and Continue For skips the
                     ' polynomial for that grid point.
-                    If IntEnergy(Index) = Energy(DoubleIndex) Then
-                        Int_Mt(Index) = TempMt(DoubleIndex)
+                    If IntEnergy(Index) = Energy(DataIndex) Then
+                        Int_Mt(Index) = TempMt(DataIndex)
                         ' I0 is carried along only for PF output, which needs I0 and It columns.
                         ' The other outputs write Mt alone.
                         If Flg_SaveFileFormat = 0 Then
-                            Int_I0_cps(Index) = TempI0(DoubleIndex)
+                            Int_I0_cps(Index) = TempI0(DataIndex)
                         End If
                         Continue For
                     End If
                     ' The scan also stops at EndPoint even when the grid energy is higher. Grid
                     ' points above the data therefore fall into the EndPoint case and get the
-                    ' value measured at EndPoint. DoubleIndex always stays between StartPoint and
+                    ' value measured at EndPoint. DataIndex always stays between StartPoint and
                     ' EndPoint.
-                    If DoubleIndex = EndPoint Then Exit Do
-                    DoubleIndex += 1
+                    If DataIndex = EndPoint Then Exit Do
+                    DataIndex += 1
                 Loop
                 ' Interpolation '4Newton Method Condition Check
-                Select Case DoubleIndex
+                Select Case DataIndex
                     ' Select Case takes the first Case that matches. With short data, where for
                     ' example StartPoint+2 equals EndPoint-1, the earlier branch wins. Grid points
                     ' at or below the first usable energy land here and take the value at
                     ' StartPoint unchanged.
                     Case StartPoint
-                        Int_Mt(Index) = TempMt(DoubleIndex)
+                        Int_Mt(Index) = TempMt(DataIndex)
                         If Flg_SaveFileFormat = 0 Then
-                            Int_I0_cps(Index) = TempI0(DoubleIndex)
+                            Int_I0_cps(Index) = TempI0(DataIndex)
                         End If
                     Case StartPoint + 1
-                        ' This is the straight line through the points at DoubleIndex and
-                        ' DoubleIndex+1, evaluated at the grid energy. Example: points (10, 1.0)
+                        ' This is the straight line through the points at DataIndex and
+                        ' DataIndex+1, evaluated at the grid energy. Example: points (10, 1.0)
                         ' and (20, 3.0) at energy 15 give slope 0.2 times 15 = 3, plus intercept
                         ' (1.0*20 - 3.0*10)/10 = -1, so 2.0.
-                        Int_Mt(Index) = ((TempMt(DoubleIndex + 1) -
-                             TempMt(DoubleIndex)) / (Energy(DoubleIndex + 1) -
-                              Energy(DoubleIndex))) * IntEnergy(Index) +
-                               (TempMt(DoubleIndex) * Energy(DoubleIndex + 1) -
-                                 TempMt(DoubleIndex + 1) * Energy(DoubleIndex)) /
-                                    (Energy(DoubleIndex + 1) - Energy(DoubleIndex))
+                        Int_Mt(Index) = ((TempMt(DataIndex + 1) -
+                             TempMt(DataIndex)) / (Energy(DataIndex + 1) -
+                              Energy(DataIndex))) * IntEnergy(Index) +
+                               (TempMt(DataIndex) * Energy(DataIndex + 1) -
+                                 TempMt(DataIndex + 1) * Energy(DataIndex)) /
+                                    (Energy(DataIndex + 1) - Energy(DataIndex))
                         If Flg_SaveFileFormat = 0 Then
                             Int_I0_cps(Index) =
-                                               ((TempI0(DoubleIndex + 1) -
-                                                    TempI0(DoubleIndex)) /
-                                                      (Energy(DoubleIndex + 1) -
-                                                       Energy(DoubleIndex))) *
+                                               ((TempI0(DataIndex + 1) -
+                                                    TempI0(DataIndex)) /
+                                                      (Energy(DataIndex + 1) -
+                                                       Energy(DataIndex))) *
                                                         IntEnergy(Index) +
-                                                         (TempI0(DoubleIndex) *
-                                                          Energy(DoubleIndex + 1) -
-                                                           TempI0(DoubleIndex + 1) *
-                                                            Energy(DoubleIndex)) /
-                                                             (Energy(DoubleIndex + 1) -
-                                                                 Energy(DoubleIndex))
+                                                         (TempI0(DataIndex) *
+                                                          Energy(DataIndex + 1) -
+                                                           TempI0(DataIndex + 1) *
+                                                            Energy(DataIndex)) /
+                                                             (Energy(DataIndex + 1) -
+                                                                 Energy(DataIndex))
                         End If
                     Case EndPoint - 1
-                        Int_Mt(Index) = ((TempMt(DoubleIndex + 1) -
-                            TempMt(DoubleIndex)) / (Energy(DoubleIndex + 1) -
-                              Energy(DoubleIndex))) * IntEnergy(Index) +
-                               (TempMt(DoubleIndex) * Energy(DoubleIndex + 1) -
-                                 TempMt(DoubleIndex + 1) * Energy(DoubleIndex)) /
-                                    (Energy(DoubleIndex + 1) - Energy(DoubleIndex))
+                        Int_Mt(Index) = ((TempMt(DataIndex + 1) -
+                            TempMt(DataIndex)) / (Energy(DataIndex + 1) -
+                              Energy(DataIndex))) * IntEnergy(Index) +
+                               (TempMt(DataIndex) * Energy(DataIndex + 1) -
+                                 TempMt(DataIndex + 1) * Energy(DataIndex)) /
+                                    (Energy(DataIndex + 1) - Energy(DataIndex))
                         If Flg_SaveFileFormat = 0 Then
                             Int_I0_cps(Index) =
-                                               ((TempI0(DoubleIndex + 1) -
-                                                    TempI0(DoubleIndex)) /
-                                                      (Energy(DoubleIndex + 1) -
-                                                       Energy(DoubleIndex))) *
+                                               ((TempI0(DataIndex + 1) -
+                                                    TempI0(DataIndex)) /
+                                                      (Energy(DataIndex + 1) -
+                                                       Energy(DataIndex))) *
                                                         IntEnergy(Index) +
-                                                         (TempI0(DoubleIndex) *
-                                                          Energy(DoubleIndex + 1) -
-                                                           TempI0(DoubleIndex + 1) *
-                                                            Energy(DoubleIndex)) /
-                                                             (Energy(DoubleIndex + 1) -
-                                                                 Energy(DoubleIndex))
+                                                         (TempI0(DataIndex) *
+                                                          Energy(DataIndex + 1) -
+                                                           TempI0(DataIndex + 1) *
+                                                            Energy(DataIndex)) /
+                                                             (Energy(DataIndex + 1) -
+                                                                 Energy(DataIndex))
                         End If
                     Case EndPoint
-                        Int_Mt(Index) = TempMt(DoubleIndex)
+                        Int_Mt(Index) = TempMt(DataIndex)
                         If Flg_SaveFileFormat = 0 Then
-                            Int_I0_cps(Index) = TempI0(DoubleIndex)
+                            Int_I0_cps(Index) = TempI0(DataIndex)
                         End If
-                    ' Window DoubleIndex-2 to DoubleIndex+1: four points, a cubic.
+                    ' Window DataIndex-2 to DataIndex+1: four points, a cubic.
                     Case StartPoint + 2
-                        NewtonIntp(DoubleIndex - 2, DoubleIndex + 1, Index)
+                        NewtonIntp(DataIndex - 2, DataIndex + 1, Index)
                         If Flg_SaveFileFormat = 0 Then
-                            NewtonIntpI0(DoubleIndex - 2, DoubleIndex + 1, Index)
+                            NewtonIntpI0(DataIndex - 2, DataIndex + 1, Index)
                         End If
                     Case EndPoint - 2
-                        NewtonIntp(DoubleIndex - 2, DoubleIndex + 1, Index)
+                        NewtonIntp(DataIndex - 2, DataIndex + 1, Index)
                         If Flg_SaveFileFormat = 0 Then
-                            NewtonIntpI0(DoubleIndex - 2, DoubleIndex + 1, Index)
+                            NewtonIntpI0(DataIndex - 2, DataIndex + 1, Index)
                         End If
-                    ' Window DoubleIndex-3 to DoubleIndex+2: six points, degree five.
+                    ' Window DataIndex-3 to DataIndex+2: six points, degree five.
                     Case StartPoint + 3
-                        NewtonIntp(DoubleIndex - 3, DoubleIndex + 2, Index)
+                        NewtonIntp(DataIndex - 3, DataIndex + 2, Index)
                         If Flg_SaveFileFormat = 0 Then
-                            NewtonIntpI0(DoubleIndex - 3, DoubleIndex + 2, Index)
+                            NewtonIntpI0(DataIndex - 3, DataIndex + 2, Index)
                         End If
                     Case EndPoint - 3
-                        NewtonIntp(DoubleIndex - 3, DoubleIndex + 2, Index)
+                        NewtonIntp(DataIndex - 3, DataIndex + 2, Index)
                         If Flg_SaveFileFormat = 0 Then
-                            NewtonIntpI0(DoubleIndex - 3, DoubleIndex + 2, Index)
+                            NewtonIntpI0(DataIndex - 3, DataIndex + 2, Index)
                         End If
-                    ' Window DoubleIndex-4 to DoubleIndex+3: eight points, degree seven.
+                    ' Window DataIndex-4 to DataIndex+3: eight points, degree seven.
                     Case StartPoint + 4
-                        NewtonIntp(DoubleIndex - 4, DoubleIndex + 3, Index)
+                        NewtonIntp(DataIndex - 4, DataIndex + 3, Index)
                         If Flg_SaveFileFormat = 0 Then
-                            NewtonIntpI0(DoubleIndex - 4, DoubleIndex + 3, Index)
+                            NewtonIntpI0(DataIndex - 4, DataIndex + 3, Index)
                         End If
                     Case EndPoint - 4
-                        NewtonIntp(DoubleIndex - 4, DoubleIndex + 3, Index)
+                        NewtonIntp(DataIndex - 4, DataIndex + 3, Index)
                         If Flg_SaveFileFormat = 0 Then
-                            NewtonIntpI0(DoubleIndex - 4, DoubleIndex + 3, Index)
+                            NewtonIntpI0(DataIndex - 4, DataIndex + 3, Index)
                         End If
                     Case Else
-                        ' Case Else only runs for DoubleIndex from StartPoint+5 to EndPoint-5. Its
-                        ' window of ten points, DoubleIndex-5 to DoubleIndex+4, therefore stays
+                        ' Case Else only runs for DataIndex from StartPoint+5 to EndPoint-5. Its
+                        ' window of ten points, DataIndex-5 to DataIndex+4, therefore stays
                         ' inside StartPoint..EndPoint-1. The fit is degree nine.
-                        NewtonIntp(DoubleIndex - 5, DoubleIndex + 4, Index)
+                        NewtonIntp(DataIndex - 5, DataIndex + 4, Index)
                         If Flg_SaveFileFormat = 0 Then
-                            NewtonIntpI0(DoubleIndex - 5, DoubleIndex + 4, Index)
+                            NewtonIntpI0(DataIndex - 5, DataIndex + 4, Index)
                         End If
                 End Select
             Next Index
@@ -1523,7 +1519,7 @@ Partial Public Class MulEIntp
         Select Case Flg_FileFormat
             Case 0     'PF
                 Select Case Flg
-                    Case 0                                                  'not .qd file
+                    Case 0                                                  '.qd file
                         ' Flag 0 means the input ended in ".qd"; those three characters are
                         ' replaced. Example: "C:\d\a.qd" with identifier "intp" becomes
                         ' "C:\d\a_intp.qd".
@@ -1616,9 +1612,9 @@ Partial Public Class MulEIntp
         Select Case Flg_FileFormat
             Case 0        'qd
                 Select Case Flg
-                    Case 0                                                  'not .qd file
+                    Case 0                                                  '.qd file
                         SaveName = Mid(name, 1, Len(name) - 3) & "_" & Trim(Identifier) & ".ex3"       'Save File name
-                    Case 1      'selected .qd file
+                    Case 1      'other file
                         For IndexBuf = Len(name) To 1 Step -1
                             StrBuffer = Mid(name, IndexBuf, 1)
                             If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
@@ -1683,7 +1679,7 @@ Partial Public Class MulEIntp
     ''' </summary>
     Private Sub SaveMtFile(ByVal Name As String, Points As Integer,
                            ByVal Flg As Integer, ByRef SaveName As String)
-        Dim IndexBuG As Integer
+        Dim IndexBuf As Integer
         Dim IndexBufBack As Integer
         Dim Index As Integer
         Dim FunitOutp As Integer
@@ -1691,28 +1687,28 @@ Partial Public Class MulEIntp
         Select Case Flg_FileFormat
             Case 0        'qd
                 Select Case Flg
-                    Case 0    'not .qd file
+                    Case 0    '.qd file
                         SaveName = Mid(Name, 1, Len(Name) - 3) & "_" & Trim(Identifier) & ".mt"      'Save File name
-                    Case 1 'selected .qd file
-                        For IndexBuG = Len(Name) To 1 Step -1
-                            StrBuffer = Mid(Name, IndexBuG, 1)
+                    Case 1 'other file
+                        For IndexBuf = Len(Name) To 1 Step -1
+                            StrBuffer = Mid(Name, IndexBuf, 1)
                             If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
                                 IndexBufBack = Len(Name)
                                 SaveName = Name & "_" & Trim(Identifier) & ".mt"  'Save File name
                                 Exit For
                             ElseIf StrBuffer = "." Then                   'Find Separator "."
                                 If Strings.Right(Trim(Name), 3) = ".qd" Then
-                                    IndexBufBack = IndexBuG - 1
+                                    IndexBufBack = IndexBuf - 1
                                     SaveName = Mid(Name, 1, IndexBufBack) & "_" & Trim(Identifier) & ".mt" 'Save File name
                                     Exit For
                                 Else
-                                    SaveName = Mid(Name, 1, IndexBuG - 1) &
-                                  Replace(Name, ".", "_", IndexBuG, -1) & "_" &
+                                    SaveName = Mid(Name, 1, IndexBuf - 1) &
+                                  Replace(Name, ".", "_", IndexBuf, -1) & "_" &
                                    Trim(Identifier) & ".mt"  'Save File name
                                 End If
                                 Exit For
                             End If
-                        Next IndexBuG
+                        Next IndexBuf
                 End Select
             Case 1      '1:rex/ex3
 
@@ -1751,14 +1747,14 @@ Partial Public Class MulEIntp
         Dim Index As Integer
         Dim FunitOutp As Integer
         Dim StrBuffer As String
-        Dim FoldName As String
+        Dim FileNameOnly As String
         Dim IndexBuf As Integer
         Dim Str As String
         'Get the Original File Name Only
         For IndexBuf = Len(name) To 1 Step -1
             StrBuffer = Mid(name, IndexBuf, 1)
             If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
-                FoldName = Mid(name, IndexBuf + 1)
+                FileNameOnly = Mid(name, IndexBuf + 1)
                 Exit For
             ElseIf IndexBuf = 1 Then
                 Exit Sub
@@ -1767,29 +1763,29 @@ Partial Public Class MulEIntp
         Select Case Flg_FileFormat
             Case 0     'PF
                 Select Case Flg
-                    Case 0                                                  'not .qd file
-                        FoldName = Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".qd"    'Save File name
+                    Case 0                                                  '.qd file
+                        FileNameOnly = Mid(FileNameOnly, 1, Len(FileNameOnly) - 3) & "_" & Trim(Identifier) & ".qd"    'Save File name
                     Case 1
-                        For IndexBuf = Len(FoldName) To 1 Step -1
-                            StrBuffer = Mid(FoldName, IndexBuf, 1)
+                        For IndexBuf = Len(FileNameOnly) To 1 Step -1
+                            StrBuffer = Mid(FileNameOnly, IndexBuf, 1)
                             If StrBuffer = "." Then
-                                If Strings.Right(Trim(FoldName), 3) = ".qd" Then
-                                    FoldName = Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".qd"
+                                If Strings.Right(Trim(FileNameOnly), 3) = ".qd" Then
+                                    FileNameOnly = Mid(FileNameOnly, 1, Len(FileNameOnly) - 3) & "_" & Trim(Identifier) & ".qd"
                                     Exit For
                                 Else
-                                    FoldName = Mid(FoldName, 1, IndexBuf - 1) &
-                                    Replace(FoldName, ".", "_", IndexBuf, -1) & "_" & Trim(Identifier) & ".qd"
+                                    FileNameOnly = Mid(FileNameOnly, 1, IndexBuf - 1) &
+                                    Replace(FileNameOnly, ".", "_", IndexBuf, -1) & "_" & Trim(Identifier) & ".qd"
                                     Exit For
                                 End If
                             ElseIf IndexBuf = 1 Then
-                                FoldName = FoldName & "_" & Trim(Identifier) & ".qd"
+                                FileNameOnly = FileNameOnly & "_" & Trim(Identifier) & ".qd"
                                 Exit For
                             End If
                         Next IndexBuf
                 End Select
                 ' The naming rules match SavePfFormat, applied to the bare file name.
                 If Len(SaveFilePath) = 0 Then Exit Sub
-                SaveName = SaveFilePath & "\" & FoldName
+                SaveName = SaveFilePath & "\" & FileNameOnly
                 If Flg_OverWrite = 0 Then
                     If System.IO.File.Exists(SaveName) = True Then
                         Flg_SaveData = 2
@@ -1847,51 +1843,51 @@ Partial Public Class MulEIntp
         Dim Index As Integer
         Dim FunitOutp As Integer
         Dim StrBuffer As String
-        Dim FoldName As String
-        Dim IndexBuG As Integer
+        Dim FileNameOnly As String
+        Dim IndexBuf As Integer
         'Get the Original File Name Only
-        For IndexBuG = Len(name) To 1 Step -1
-            StrBuffer = Mid(name, IndexBuG, 1)
+        For IndexBuf = Len(name) To 1 Step -1
+            StrBuffer = Mid(name, IndexBuf, 1)
             If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
-                FoldName = Mid(name, IndexBuG + 1)
+                FileNameOnly = Mid(name, IndexBuf + 1)
                 Exit For
-            ElseIf IndexBuG = 1 Then
+            ElseIf IndexBuf = 1 Then
                 Exit Sub
             End If
-        Next IndexBuG
+        Next IndexBuf
         Select Case Flg_FileFormat
             Case 0        'qd
                 Select Case Flg
-                    Case 0                                                  'not .qd file
-                        FoldName = Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".ex3"       'Save File name
-                    Case 1      'selected .qd file
-                        For IndexBuG = Len(FoldName) To 1 Step -1
-                            StrBuffer = Mid(FoldName, IndexBuG, 1)
+                    Case 0                                                  '.qd file
+                        FileNameOnly = Mid(FileNameOnly, 1, Len(FileNameOnly) - 3) & "_" & Trim(Identifier) & ".ex3"       'Save File name
+                    Case 1      'other file
+                        For IndexBuf = Len(FileNameOnly) To 1 Step -1
+                            StrBuffer = Mid(FileNameOnly, IndexBuf, 1)
                             If StrBuffer = "." Then                   'Find Separator "."
-                                If Strings.Right(Trim(FoldName), 3) = ".qd" Then
-                                    FoldName =
-                                   Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".ex3" 'Save File name
+                                If Strings.Right(Trim(FileNameOnly), 3) = ".qd" Then
+                                    FileNameOnly =
+                                   Mid(FileNameOnly, 1, Len(FileNameOnly) - 3) & "_" & Trim(Identifier) & ".ex3" 'Save File name
                                     Exit For
                                 Else
-                                    FoldName = Mid(FoldName, 1, IndexBuG - 1) &
-                           Replace(FoldName, ".", "_", IndexBuG, -1) & "_" & Trim(Identifier) & ".ex3"  'Save File name
+                                    FileNameOnly = Mid(FileNameOnly, 1, IndexBuf - 1) &
+                           Replace(FileNameOnly, ".", "_", IndexBuf, -1) & "_" & Trim(Identifier) & ".ex3"  'Save File name
                                     Exit For
                                 End If
-                            ElseIf IndexBuG = 1 Then
-                                FoldName = FoldName & "_" & Trim(Identifier) & ".ex3"
+                            ElseIf IndexBuf = 1 Then
+                                FileNameOnly = FileNameOnly & "_" & Trim(Identifier) & ".ex3"
                                 Exit For
                             End If
-                        Next IndexBuG
+                        Next IndexBuf
                 End Select
             Case 1      '1:rex/ex3
-                FoldName = Mid(FoldName, 1, Len(FoldName) - 4) & "_" & Trim(Identifier) & ".ex3"
+                FileNameOnly = Mid(FileNameOnly, 1, Len(FileNameOnly) - 4) & "_" & Trim(Identifier) & ".ex3"
             Case 2
 
                 Exit Sub
         End Select
         'SaveFileName
         If Len(SaveFilePath) = 0 Then Exit Sub
-        SaveName = SaveFilePath & "\" & FoldName
+        SaveName = SaveFilePath & "\" & FileNameOnly
         'ExportData
         If Flg_OverWrite = 0 Then
             If System.IO.File.Exists(SaveName) = True Then
@@ -1927,50 +1923,50 @@ Partial Public Class MulEIntp
         Dim Index As Integer
         Dim FunitOutp As Integer
         Dim StrBuffer As String
-        Dim FoldName As String
-        Dim IndexBuG As Integer
+        Dim FileNameOnly As String
+        Dim IndexBuf As Integer
         'Get the Original File Name Only
-        For IndexBuG = Len(name) To 1 Step -1
-            StrBuffer = Mid(name, IndexBuG, 1)
+        For IndexBuf = Len(name) To 1 Step -1
+            StrBuffer = Mid(name, IndexBuf, 1)
             If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
-                FoldName = Mid(name, IndexBuG + 1)
+                FileNameOnly = Mid(name, IndexBuf + 1)
                 Exit For
-            ElseIf IndexBuG = 1 Then
+            ElseIf IndexBuf = 1 Then
                 Exit Sub
             End If
-        Next IndexBuG
+        Next IndexBuf
         Select Case Flg_FileFormat
             Case 0        'qd
                 Select Case Flg
-                    Case 0                                                  'not .qd file
-                        FoldName = Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".mt"       'Save File name
-                    Case 1      'selected .qd file
-                        For IndexBuG = Len(FoldName) To 1 Step -1
-                            StrBuffer = Mid(FoldName, IndexBuG, 1)
+                    Case 0                                                  '.qd file
+                        FileNameOnly = Mid(FileNameOnly, 1, Len(FileNameOnly) - 3) & "_" & Trim(Identifier) & ".mt"       'Save File name
+                    Case 1      'other file
+                        For IndexBuf = Len(FileNameOnly) To 1 Step -1
+                            StrBuffer = Mid(FileNameOnly, IndexBuf, 1)
                             If StrBuffer = "." Then                   'Find Separator "."
-                                If Strings.Right(Trim(FoldName), 3) = ".qd" Then
-                                    FoldName =
-                                   Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".mt" 'Save File name
+                                If Strings.Right(Trim(FileNameOnly), 3) = ".qd" Then
+                                    FileNameOnly =
+                                   Mid(FileNameOnly, 1, Len(FileNameOnly) - 3) & "_" & Trim(Identifier) & ".mt" 'Save File name
                                     Exit For
                                 Else
-                                    FoldName = Mid(FoldName, 1, IndexBuG - 1) &
-                           Replace(FoldName, ".", "_", IndexBuG, -1) & "_" & Trim(Identifier) & ".mt"  'Save File name
+                                    FileNameOnly = Mid(FileNameOnly, 1, IndexBuf - 1) &
+                           Replace(FileNameOnly, ".", "_", IndexBuf, -1) & "_" & Trim(Identifier) & ".mt"  'Save File name
                                     Exit For
                                 End If
-                            ElseIf IndexBuG = 1 Then
-                                FoldName = FoldName & "_" & Trim(Identifier) & ".mt"
+                            ElseIf IndexBuf = 1 Then
+                                FileNameOnly = FileNameOnly & "_" & Trim(Identifier) & ".mt"
                                 Exit For
                             End If
-                        Next IndexBuG
+                        Next IndexBuf
                 End Select
             Case 1      '1:rex/ex3
-                FoldName = Mid(FoldName, 1, Len(FoldName) - 4) & "_" & Trim(Identifier) & ".mt"
+                FileNameOnly = Mid(FileNameOnly, 1, Len(FileNameOnly) - 4) & "_" & Trim(Identifier) & ".mt"
             Case 2
-                FoldName = Mid(FoldName, 1, Len(FoldName) - 3) & "_" & Trim(Identifier) & ".mt"
+                FileNameOnly = Mid(FileNameOnly, 1, Len(FileNameOnly) - 3) & "_" & Trim(Identifier) & ".mt"
         End Select
         'Set name
         If Len(SaveFilePath) = 0 Then Exit Sub
-        SaveName = SaveFilePath & "\" & FoldName
+        SaveName = SaveFilePath & "\" & FileNameOnly
         If Flg_OverWrite = 0 Then
             If System.IO.File.Exists(SaveName) = True Then
                 Flg_SaveData = 2
@@ -2067,7 +2063,7 @@ Partial Public Class MulEIntp
     End Function
 #End Region
 #Region "Control Form"
-    Private Sub Form1_Closed(ByVal sender As Object,
+    Private Sub MulEIntp_Closed(ByVal sender As Object,
                              ByVal e As EventArgs) Handles MyBase.Closed
         ' Closing the handle lets a later instance acquire the mutex.
         AppMutex.Close()
@@ -2154,13 +2150,13 @@ Partial Public Class MulEIntp
         Dim Index As Integer
         Try
             If Flg_Angle = 0 Then               'Obs Energy Calc
-                For Index = 0 To Datapoints - 1
+                For Index = 0 To DataPoints - 1
                     ' Rounded to 8 decimals, the precision the energies are written with and
                     ' compared at for exact grid matches.
                     Energy(Index) = Math.Round(cAtoE(Angle_Obs(Index)), 8)
                 Next Index
             ElseIf Flg_Angle = 1 Then           'Cal Energy Calc
-                For Index = 0 To Datapoints - 1
+                For Index = 0 To DataPoints - 1
                     Energy(Index) = Math.Round(cAtoE(Angle_Cal(Index)), 8)
                 Next Index
             Else
@@ -2176,13 +2172,13 @@ Partial Public Class MulEIntp
         Try
             Select Case Flg_DetectionMode
                 Case 0        'Trans
-                    For Index = 0 To Datapoints - 1
+                    For Index = 0 To DataPoints - 1
                         ' Transmission: Mt = -ln(It / I0). Example: I0 1000 and It 368 give about
                         ' 0.9997. A zero or negative ratio gives Infinity or NaN and no exception.
                         Mt(Index) = -(Math.Log((It(Index) / I0(Index))))
                     Next Index
                 Case 1        'Fluo
-                    For Index = 0 To Datapoints - 1
+                    For Index = 0 To DataPoints - 1
                         ' Fluorescence is the plain ratio It / I0.
                         Mt(Index) = It(Index) / I0(Index)
                     Next Index
@@ -2199,19 +2195,13 @@ Partial Public Class MulEIntp
     ''' Infinity.
     ''' </summary>
     Private Function cAtoE(ByVal angle As Double) As Double
-        Dim sinval As Double
-        Dim tmp As Double
-        sinval = Math.Sin((angle / 180) * Math.PI)
-        tmp = EAfactor / (2 * BL_Dcryst * sinval)
-        cAtoE = tmp
+        cAtoE = EAfactor / (2 * BL_Dcryst * Math.Sin((angle / 180) * Math.PI))
     End Function
     ''' <summary>
     ''' Inverse of cAtoE. When EAfactor / (2 d E) exceeds 1, Asin returns NaN.
     ''' </summary>
     Private Function cEtoA(ByVal energy As Double) As Double
-        Dim tmp As Double
-        tmp = (EAfactor / (2 * BL_Dcryst)) / energy
-        cEtoA = (Math.Asin(tmp)) / Math.PI * 180
+        cEtoA = (Math.Asin((EAfactor / (2 * BL_Dcryst)) / energy)) / Math.PI * 180
     End Function
     ''' <summary>
     ''' Builds an ex3 header from the raw header fields. Empty keys stay in the header. It ends with
