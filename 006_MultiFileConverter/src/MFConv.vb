@@ -79,8 +79,8 @@ Public Class MFConv
         End If
 
         Default_Path = "C:\Documents and Settings\All Users\Documents"
-        ' Setting the index fires CBEtoAConstant_Click, the only place EAfactor is assigned. Until
-        ' it runs EAfactor is 0 and every energy would come out 0.
+        ' Setting the index fires CBEtoAConstant_SelectedIndexChanged, the only place EAfactor is
+        ' assigned. Until it runs EAfactor is 0 and every energy would come out 0.
         CBEtoAConstant.SelectedIndex = 0    'selects "12398.52[eV s]" for EtoA Constant
         ' This fires RButSelectRexFormat_CheckedChanged, which sets Flg_SaveFileFormat to 1. If
         ' the flag stayed 0, no save branch in ButFileConvert_Click would match and every file
@@ -156,17 +156,11 @@ Public Class MFConv
                 'If "**sm.qd" is followed after "Integration FileName", so it should be cut off
                 Cutbuf = Trim(buf)
                 If Strings.Right(Cutbuf, 4) = ".ex3" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 4) = ".rex" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 5) = ".intp" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".qc" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".sm" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".mt" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".qd" Then
                     ReadFileName(i) = Trim(Cutbuf)
                     Flg_qdFile(i) = 0
@@ -249,17 +243,11 @@ Public Class MFConv
                 'If "**sm.qd" is followed after "Integration FileName", so it should be cut off
                 Cutbuf = Trim(buf)
                 If Strings.Right(Cutbuf, 4) = ".ex3" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 4) = ".rex" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 5) = ".intp" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".qc" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".sm" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".mt" Then
-                    i = i
                 ElseIf Strings.Right(Cutbuf, 3) = ".qd" Then
                     ReadFileName(i) = buf
                     Flg_qdFile(i) = 0
@@ -463,8 +451,6 @@ Public Class MFConv
         Array.Clear(It, 0, 8912)
         Array.Clear(Energy, 0, 8912)
         Array.Clear(Mt, 0, 8912)
-
-        Exit Sub
 
     End Sub
 
@@ -720,10 +706,9 @@ Public Class MFConv
     ''' </summary>
     Private Sub SaveData(ByVal Name As String, ByVal Points As Integer, ByVal Flg As Integer, ByRef SaveName As String)
 
-        Dim ex3_Line As String
         Dim i As Integer
         Dim FileNumber As Integer
-        Dim j, k As Integer
+        Dim j As Integer
         Dim Moji As String
 
         Select Case Flg
@@ -738,14 +723,12 @@ Public Class MFConv
                 For j = Len(Name) To 1 Step -1
                     Moji = Mid(Name, j, 1)
                     If Moji = IO.Path.DirectorySeparatorChar Then
-                        k = Len(Name)
                         SaveName = Name & ".ex3"
                         Exit For
 
                     ElseIf Moji = "." Then
                         If Strings.Right(Trim(Name), 3) = ".qd" Then
-                            k = j - 1
-                            SaveName = Mid(Name, 1, k) & ".ex3"
+                            SaveName = Mid(Name, 1, j - 1) & ".ex3"
 
                         Else
                             ' Strings.Replace with a start position returns only the part from
@@ -775,7 +758,6 @@ Public Class MFConv
         CreatEx3Header(AbsAtom, AbsEdge)
         ' CreatEx3Header ends every line with vbNewLine. Print adds no newline, and the
         ' PrintLine() after it leaves one blank line before [EX_BEGIN].
-        ex3_Line = Ex3_Header
 
         FileNumber = FreeFile()
         Try
@@ -785,7 +767,7 @@ Public Class MFConv
         End Try
 
         'files up to "[ex_begin]"
-        Print(FileNumber, ex3_Line)
+        Print(FileNumber, Ex3_Header)
         PrintLine(FileNumber)
         PrintLine(FileNumber, "[EX_BEGIN]")
 
@@ -815,7 +797,7 @@ Public Class MFConv
 
         Dim i As Integer
         Dim FileNumber As Integer
-        Dim j, k As Integer
+        Dim j As Integer
         Dim Moji As String
 
         Select Case Flg
@@ -830,14 +812,12 @@ Public Class MFConv
                 For j = Len(Name) To 1 Step -1
                     Moji = Mid(Name, j, 1)
                     If Moji = IO.Path.DirectorySeparatorChar Then
-                        k = Len(Name)
                         SaveName = Name & ".mt"
                         Exit For
 
                     ElseIf Moji = "." Then
                         If Strings.Right(Trim(Name), 3) = ".qd" Then
-                            k = j - 1
-                            SaveName = Mid(Name, 1, k) & ".mt"
+                            SaveName = Mid(Name, 1, j - 1) & ".mt"
 
                         Else
                             SaveName = Mid(Name, 1, j - 1) _
@@ -882,7 +862,6 @@ Public Class MFConv
     ''' </summary>
     Private Sub SaveDataToOtherFolder(ByVal Name As String, ByVal Points As Integer, ByVal Flg As Integer, ByRef SaveName As String)
 
-        Dim ex3_Line As String
         Dim Ex3FileName As String = Nothing
         Dim i As Integer
         Dim FileNumber As Integer
@@ -956,7 +935,6 @@ Public Class MFConv
         End If
 
         CreatEx3Header(AbsAtom, AbsEdge)
-        ex3_Line = Ex3_Header
 
         FileNumber = FreeFile()
         Try
@@ -966,7 +944,7 @@ Public Class MFConv
         End Try
 
         'files up to "[ex_begin]"
-        Print(FileNumber, ex3_Line)
+        Print(FileNumber, Ex3_Header)
         PrintLine(FileNumber)
         PrintLine(FileNumber, "[EX_BEGIN]")
 
@@ -1086,13 +1064,9 @@ Public Class MFConv
     ''' </summary>
     Private Function cAtoE(ByVal angle As Double) As Double
 
-        Dim tmp_angle As Double
-
-        tmp_angle = Sin(angle / 180 * PI)
-
         'This is original formula
         'BL_Dcryst*2 = 2D[]  EAfactor = Planc Constant * Light Speed = h * c
-        cAtoE = EAfactor / (2 * BL_Dcryst * tmp_angle)
+        cAtoE = EAfactor / (2 * BL_Dcryst * Sin(angle / 180 * PI))
 
     End Function
 
@@ -1146,12 +1120,12 @@ Public Class MFConv
 #End Region
 
 
-#Region " Coose EtoAConstant "
+#Region " Choose EtoAConstant "
     ''' <summary>
     ''' EAfactor is hc in eV·Å, so with d in ångström the energy comes out in eV. Item 0 maps to
     ''' 12398.52 and item 1 to 12398.1.
     ''' </summary>
-    Private Sub CBEtoAConstant_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBEtoAConstant.SelectedIndexChanged
+    Private Sub CBEtoAConstant_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBEtoAConstant.SelectedIndexChanged
 
         If CBEtoAConstant.SelectedIndex = 0 Then
             EAfactor = 12398.52
