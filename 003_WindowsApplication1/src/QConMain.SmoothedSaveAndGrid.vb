@@ -267,7 +267,7 @@ Partial Public Class QConMain
     ''' wavelength. For example, 12398.52 / 8979 eV ≈ 1.3808 Å. Any other index leaves EAfactor
     ''' unchanged.
     ''' </summary>
-    Private Sub CBEtoAConstant_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBEtoAConstant.SelectedIndexChanged
+    Private Sub CBEtoAConstant_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBEtoAConstant.SelectedIndexChanged
         If CBEtoAConstant.SelectedIndex = 0 Then
             PublicConst.EAfactor = 12398.52
         ElseIf CBEtoAConstant.SelectedIndex = 1 Then
