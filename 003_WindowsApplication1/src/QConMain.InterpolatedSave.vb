@@ -422,9 +422,9 @@ Partial Public Class QConMain
         Ret = myDg.ShowDialog()
         If Ret = Windows.Forms.DialogResult.OK Then
             ' The memo shows the point count and then one energy per line, separated by CR LF.
-            MemoText = Microsoft.VisualBasic.Trim(IntDataPoints) & " points" & Chr(&HD) & Chr(&HA)
+            MemoText = Microsoft.VisualBasic.Trim(IntDataPoints) & " points" & vbCrLf
             For cLen = 0 To IntDataPoints - 1
-                MemoText = MemoText & Format(IntEnergy(cLen), "######.00000000") & Chr(&HD) & Chr(&HA)
+                MemoText = MemoText & Format(IntEnergy(cLen), "######.00000000") & vbCrLf
             Next
             TBIntmemo.Text = MemoText
             ' Interpolation is enabled only after the dialog returns OK. Cancel leaves the button

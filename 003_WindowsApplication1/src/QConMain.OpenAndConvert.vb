@@ -399,7 +399,7 @@ Partial Public Class QConMain
 
             Ex3_Header = Trim(Inputdata)
             Do
-                Ex3_Header = Ex3_Header & Chr(13) & Chr(10)
+                Ex3_Header = Ex3_Header & vbCrLf
                 Inputdata = Trim(LineInput(FileNum))
                 Ex3_Header = Ex3_Header & Inputdata
             Loop Until Inputdata = "[EX_BEGIN]"
@@ -419,7 +419,7 @@ Partial Public Class QConMain
                             Energy(DataNum) = Trim(Mid(Inputdata, 1, k))
                             Mt(DataNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
                             Exit For
-                        ElseIf Ch = Chr(9) Then
+                        ElseIf Ch = vbTab Then
                             Energy(DataNum) = Trim(Mid(Inputdata, 1, k))
                             Mt(DataNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
                             Exit For
@@ -479,7 +479,7 @@ Partial Public Class QConMain
                             Energy(DataNum) = Trim(Mid(Inputdata, 1, k))
                             Mt(DataNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
                             Exit For
-                        ElseIf Ch = Chr(9) Then
+                        ElseIf Ch = vbTab Then
                             Energy(DataNum) = Trim(Mid(Inputdata, 1, k))
                             Mt(DataNum) = Trim(Mid(Inputdata, k + 1, Len(Inputdata) - k))
                             Exit For
