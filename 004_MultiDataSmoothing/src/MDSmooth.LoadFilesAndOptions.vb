@@ -129,12 +129,12 @@ Partial Public Class MDSmooth
         '---
         Select Case Flg_SaveFileFormat
             Case 0
-                ' Chr(34) puts double quotes around the word Identifier in the hint.
-                LblIdentifier.Text = "File name is Original file name_" + Chr(34) + "Identifier " + Chr(34) + ".qd"
+                ' ControlChars.Quote puts double quotes around the word Identifier in the hint.
+                LblIdentifier.Text = "File name is Original file name_" + ControlChars.Quote + "Identifier " + ControlChars.Quote + ".qd"
             Case 1
-                LblIdentifier.Text = "File name is Original file name_" + Chr(34) + "Identifier " + Chr(34) + ".ex3"
+                LblIdentifier.Text = "File name is Original file name_" + ControlChars.Quote + "Identifier " + ControlChars.Quote + ".ex3"
             Case 2
-                LblIdentifier.Text = "File name is Original file name_" + Chr(34) + "Identifier " + Chr(34) + ".mt"
+                LblIdentifier.Text = "File name is Original file name_" + ControlChars.Quote + "Identifier " + ControlChars.Quote + ".mt"
         End Select
     End Sub
 

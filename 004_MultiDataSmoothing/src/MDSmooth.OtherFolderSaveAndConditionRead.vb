@@ -521,11 +521,11 @@ Partial Public Class MDSmooth
         ' An output format flag outside 0 to 2 leaves this label unchanged.
         Select Case PublicVariable.Flg_SaveFileFormat 'The parameters of data convert tab
             Case 0 'PF format
-                LblIdentifier.Text = "File name is Original file name_" & Chr(34) & "Identifier " & Chr(34) & ".qd"
+                LblIdentifier.Text = "File name is Original file name_" & ControlChars.Quote & "Identifier " & ControlChars.Quote & ".qd"
             Case 1 'Rex format
-                LblIdentifier.Text = "File name is Original file name_" & Chr(34) & "Identifier " & Chr(34) & ".ex3"
+                LblIdentifier.Text = "File name is Original file name_" & ControlChars.Quote & "Identifier " & ControlChars.Quote & ".ex3"
             Case 2 'mt file
-                LblIdentifier.Text = "File name is Original file name_" & Chr(34) & "Identifier " & Chr(34) & ".mt"
+                LblIdentifier.Text = "File name is Original file name_" & ControlChars.Quote & "Identifier " & ControlChars.Quote & ".mt"
         End Select
     End Sub
 End Class
