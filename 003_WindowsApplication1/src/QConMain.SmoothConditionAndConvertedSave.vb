@@ -360,7 +360,7 @@ Partial Public Class QConMain
                 Do
                     SaveFileDialog1.Filter = "ex3 file(*.ex3)|*.ex3"
                     SaveFileDialog1.InitialDirectory = Cur_Path_Param
-                    Dim i As Integer, j As Integer
+                    Dim i As Integer
                     Dim s As String
                     i = Len(ReadFileName)
                     ' ReadFileName is scanned from its last character backwards. If a "\" comes
@@ -370,23 +370,19 @@ Partial Public Class QConMain
                     Do While (i >= 1)
                         s = Mid(ReadFileName, i, 1)
                         If s = IO.Path.DirectorySeparatorChar Then
-                            j = Len(ReadFileName)
-                            SaveFileName = Mid(ReadFileName, 1, j)
+                            SaveFileName = Mid(ReadFileName, 1, Len(ReadFileName))
                             Exit Do
                         ElseIf s = "." Then
                             ' Only .qd, .ex3 and .mt are removed whole. j = i - 1 keeps everything
                             ' before the dot, so "run1.qd" gives "run1".
                             If Strings.Right(Trim(ReadFileName), 3) = ".qd" Then
-                                j = i - 1
-                                SaveFileName = Mid(ReadFileName, 1, j)
+                                SaveFileName = Mid(ReadFileName, 1, i - 1)
                                 Exit Do
                             ElseIf Strings.Right(Trim(ReadFileName), 4) = ".ex3" Then
-                                j = i - 1
-                                SaveFileName = Mid(ReadFileName, 1, j)
+                                SaveFileName = Mid(ReadFileName, 1, i - 1)
                                 Exit Do
                             ElseIf Strings.Right(Trim(ReadFileName), 3) = ".mt" Then
-                                j = i - 1
-                                SaveFileName = Mid(ReadFileName, 1, j)
+                                SaveFileName = Mid(ReadFileName, 1, i - 1)
                                 Exit Do
                             Else
                                 ' When the name has an unknown extension, the text before the last
@@ -444,27 +440,23 @@ Partial Public Class QConMain
                 Do
                     SaveFileDialog1.Filter = "mt file(*.mt)|*.mt"
                     SaveFileDialog1.InitialDirectory = Cur_Path_Param
-                    Dim i As Integer, j As Integer
+                    Dim i As Integer
                     Dim s As String
                     i = Len(ReadFileName)
                     Do While (i >= 1)
                         s = Mid(ReadFileName, i, 1)
                         If s = IO.Path.DirectorySeparatorChar Then
-                            j = Len(ReadFileName)
-                            SaveFileName = Mid(ReadFileName, 1, j)
+                            SaveFileName = Mid(ReadFileName, 1, Len(ReadFileName))
                             Exit Do
                         ElseIf s = "." Then
                             If Strings.Right(Trim(ReadFileName), 3) = ".qd" Then
-                                j = i - 1
-                                SaveFileName = Mid(ReadFileName, 1, j)
+                                SaveFileName = Mid(ReadFileName, 1, i - 1)
                                 Exit Do
                             ElseIf Strings.Right(Trim(ReadFileName), 4) = ".ex3" Then
-                                j = i - 1
-                                SaveFileName = Mid(ReadFileName, 1, j)
+                                SaveFileName = Mid(ReadFileName, 1, i - 1)
                                 Exit Do
                             ElseIf Strings.Right(Trim(ReadFileName), 3) = ".mt" Then
-                                j = i - 1
-                                SaveFileName = Mid(ReadFileName, 1, j)
+                                SaveFileName = Mid(ReadFileName, 1, i - 1)
                                 Exit Do
                             Else
                                 SaveFileName = Mid(ReadFileName, 1, i - 1) + Replace(ReadFileName, ".", "_", i)

@@ -25,24 +25,16 @@ Partial Public Class QConMain
                 For a = Len(PublicVariable.ReadFileName) To 1 Step -1
                     NameTemp = Mid$(PublicVariable.ReadFileName, a, 1)   ' find the char "." or "\"
                     If NameTemp = IO.Path.DirectorySeparatorChar Then
-                        Dim i As Integer
-                        i = Len(PublicVariable.ReadFileName)
-                        PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                        PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, Len(PublicVariable.ReadFileName)) & "_s"
                         Exit For
                     ElseIf NameTemp = "." Then
                         If Strings.Right(Trim(PublicVariable.ReadFileName), 3) = ".qd" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, a - 1) & "_s"
                         ElseIf Strings.Right(Trim(PublicVariable.ReadFileName), 4) = ".ex3" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, a - 1) & "_s"
                         ElseIf Strings.Right(Trim(PublicVariable.ReadFileName), 3) = ".mt" Then
-                            Dim i As Integer
-                            i = a - 1
                             ' An .mt source keeps its bare name here, with no "_s".
-                            PublicVariable.SaveFileName = Mid(PublicVariable.ReadFileName, 1, i)
+                            PublicVariable.SaveFileName = Mid(PublicVariable.ReadFileName, 1, a - 1)
                         Else
                             PublicVariable.SaveFileName = Mid(PublicVariable.ReadFileName, 1, a - 1) & Replace(PublicVariable.ReadFileName, ".", "_", a)
                             PublicVariable.SaveFileName = PublicVariable.SaveFileName & "_s"
@@ -109,23 +101,15 @@ Partial Public Class QConMain
                 For a = Len(PublicVariable.ReadFileName) To 1 Step -1
                     NameTemp = Mid$(PublicVariable.ReadFileName, a, 1)   ' find the char "." or "\"
                     If NameTemp = IO.Path.DirectorySeparatorChar Then
-                        Dim i As Integer
-                        i = Len(PublicVariable.ReadFileName)
-                        PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                        PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, Len(PublicVariable.ReadFileName)) & "_s"
                         Exit For
                     ElseIf NameTemp = "." Then
                         If Strings.Right(Trim(PublicVariable.ReadFileName), 3) = ".qd" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, a - 1) & "_s"
                         ElseIf Strings.Right(Trim(PublicVariable.ReadFileName), 4) = ".ex3" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, a - 1) & "_s"
                         ElseIf Strings.Right(Trim(PublicVariable.ReadFileName), 3) = ".mt" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid(PublicVariable.ReadFileName, 1, i)
+                            PublicVariable.SaveFileName = Mid(PublicVariable.ReadFileName, 1, a - 1)
                         Else
                             PublicVariable.SaveFileName = Mid(PublicVariable.ReadFileName, 1, a - 1) & Replace(PublicVariable.ReadFileName, ".", "_", a)
                             PublicVariable.SaveFileName = PublicVariable.SaveFileName & "_s"
@@ -208,23 +192,15 @@ Partial Public Class QConMain
                 For a = Len(PublicVariable.ReadFileName) To 1 Step -1
                     NameTemp = Mid$(PublicVariable.ReadFileName, a, 1)   ' find the char "." or "\"
                     If NameTemp = IO.Path.DirectorySeparatorChar Then
-                        Dim i As Integer
-                        i = Len(PublicVariable.ReadFileName)
-                        PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                        PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, Len(PublicVariable.ReadFileName)) & "_s"
                         Exit For
                     ElseIf NameTemp = "." Then
                         If Strings.Right(Trim(PublicVariable.ReadFileName), 3) = ".qd" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, a - 1) & "_s"
                         ElseIf Strings.Right(Trim(PublicVariable.ReadFileName), 4) = ".ex3" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, a - 1) & "_s"
                         ElseIf Strings.Right(Trim(PublicVariable.ReadFileName), 3) = ".mt" Then
-                            Dim i As Integer
-                            i = a - 1
-                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, i) & "_s"
+                            PublicVariable.SaveFileName = Mid$(PublicVariable.ReadFileName, 1, a - 1) & "_s"
                         Else
                             PublicVariable.SaveFileName = Mid(PublicVariable.ReadFileName, 1, a - 1) & Replace(PublicVariable.ReadFileName, ".", "_", a)
                         End If
