@@ -312,7 +312,6 @@ Partial Public Class MDSmooth
                              ByVal Flg As Integer, ByRef SaveName As String)
 
         Dim PfFile As Integer
-        Dim Ans As Integer
         Dim Data As String
         Dim Ch As String
         Dim i As Integer
@@ -334,7 +333,6 @@ Partial Public Class MDSmooth
                         For i = Microsoft.VisualBasic.Len(name) To 1 Step -1
                             Ch = Microsoft.VisualBasic.Mid(name, i, 1)
                             If Ch = IO.Path.DirectorySeparatorChar Then
-                                Ans = Microsoft.VisualBasic.Len(name)
                                 SaveName = name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".qd"
                                 Exit For
                             ElseIf Ch = "." Then
@@ -342,8 +340,7 @@ Partial Public Class MDSmooth
                                 ' its dot turned into "_": "C:\d\scan.dat" gives
                                 ' "C:\d\scan_dat_s5.qd".
                                 If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(name), 3) = ".qd" Then
-                                    Ans = (i - 1)
-                                    SaveName = Microsoft.VisualBasic.Mid(name, 1, Ans) & _
+                                    SaveName = Microsoft.VisualBasic.Mid(name, 1, i - 1) & _
                                     "_" & Microsoft.VisualBasic.Trim(Identifier) & ".qd"
                                     Exit For
                                 Else : SaveName = Microsoft.VisualBasic.Mid(name, 1, i - 1) & _
@@ -430,7 +427,6 @@ Partial Public Class MDSmooth
                            ByVal Flg As Integer, ByRef SaveName As String)
 
         Dim Ex3File As Integer
-        Dim Ans As Integer
         Dim Ch As String
         Dim i As Integer
 
@@ -446,13 +442,11 @@ Partial Public Class MDSmooth
                         For i = Microsoft.VisualBasic.Len(name) To 1 Step -1
                             Ch = Microsoft.VisualBasic.Mid(name, i, 1)
                             If Ch = IO.Path.DirectorySeparatorChar Then
-                                Ans = Microsoft.VisualBasic.Len(name)
                                 SaveName = name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".ex3"
                                 Exit For
                             ElseIf Ch = "." Then
                                 If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(name), 3) = ".qd" Then
-                                    Ans = (i - 1)
-                                    SaveName = Microsoft.VisualBasic.Mid(name, 1, Ans) & _
+                                    SaveName = Microsoft.VisualBasic.Mid(name, 1, i - 1) & _
                                     "_" & Microsoft.VisualBasic.Trim(Identifier) & ".ex3"
                                     Exit For
                                 Else : SaveName = Microsoft.VisualBasic.Mid(name, 1, i - 1) & _
@@ -522,7 +516,6 @@ Partial Public Class MDSmooth
     Private Sub SaveMtFile(ByVal Name As String, ByVal Points As Integer, _
                            ByVal Flg As Integer, ByRef SaveName As String)
         Dim MtFile As Integer
-        Dim Ans As Integer
         Dim Ch As String
         Dim i As Integer
 
@@ -539,13 +532,11 @@ Partial Public Class MDSmooth
                         For i = Microsoft.VisualBasic.Len(Name) To 1 Step -1
                             Ch = Microsoft.VisualBasic.Mid(Name, i, 1)
                             If Ch = IO.Path.DirectorySeparatorChar Then
-                                Ans = Microsoft.VisualBasic.Len(Name)
                                 SaveName = Name & "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
                                 Exit For
                             ElseIf Ch = "." Then
                                 If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Trim(Name), 3) = ".qd" Then
-                                    Ans = (i - 1)
-                                    SaveName = Microsoft.VisualBasic.Mid(Name, 1, Ans) & _
+                                    SaveName = Microsoft.VisualBasic.Mid(Name, 1, i - 1) & _
                                     "_" & Microsoft.VisualBasic.Trim(Identifier) & ".mt"
                                     Exit For
                                 Else : SaveName = Microsoft.VisualBasic.Mid(Name, 1, i - 1) & _
