@@ -1514,7 +1514,6 @@ Partial Public Class MulEIntp
         Dim FunitOutp As Integer
         Dim StrBuffer As String
         Dim IndexBuf As Integer
-        Dim IndexBufBack As Integer
         Dim Str As String
         Select Case Flg_FileFormat
             Case 0     'PF
@@ -1532,14 +1531,12 @@ Partial Public Class MulEIntp
                         For IndexBuf = Len(name) To 1 Step -1
                             StrBuffer = Mid(name, IndexBuf, 1)
                             If StrBuffer = IO.Path.DirectorySeparatorChar Then
-                                IndexBufBack = Len(name)
                                 SaveName = name & "_" & Trim(Identifier) & ".qd"
                                 Exit For
                             ElseIf StrBuffer = "." Then
                                 If Strings.Right(Trim(name), 3) = ".qd" Then
-                                    IndexBufBack = IndexBuf - 1
                                     SaveName =
-                                Mid(name, 1, IndexBufBack) & "_" & Trim(Identifier) & ".qd"
+                                Mid(name, 1, IndexBuf - 1) & "_" & Trim(Identifier) & ".qd"
                                 Exit For
                                 Else
                                     SaveName = Mid(name, 1, IndexBuf - 1) &
@@ -1605,7 +1602,6 @@ Partial Public Class MulEIntp
     Private Sub SaveExData(ByVal name As String, Points As Integer,
                            ByVal Flg As Integer, ByRef SaveName As String)
         Dim IndexBuf As Integer
-        Dim IndexBufBack As Integer
         Dim Index As Integer
         Dim FunitOutp As Integer
         Dim StrBuffer As String
@@ -1618,13 +1614,11 @@ Partial Public Class MulEIntp
                         For IndexBuf = Len(name) To 1 Step -1
                             StrBuffer = Mid(name, IndexBuf, 1)
                             If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
-                                IndexBufBack = Len(name)
                                 SaveName = name & "_" & Trim(Identifier) & ".ex3"  'Save File name
                                 Exit For
                             ElseIf StrBuffer = "." Then                   'Find Separator "."
                                 If Strings.Right(Trim(name), 3) = ".qd" Then
-                                    IndexBufBack = IndexBuf - 1
-                                    SaveName = Mid(name, 1, IndexBufBack) & "_" & Trim(Identifier) & ".ex3" 'Save File name
+                                    SaveName = Mid(name, 1, IndexBuf - 1) & "_" & Trim(Identifier) & ".ex3" 'Save File name
                                     Exit For
                                 Else
                                     SaveName = Mid(name, 1, IndexBuf - 1) &
@@ -1680,7 +1674,6 @@ Partial Public Class MulEIntp
     Private Sub SaveMtFile(ByVal Name As String, Points As Integer,
                            ByVal Flg As Integer, ByRef SaveName As String)
         Dim IndexBuf As Integer
-        Dim IndexBufBack As Integer
         Dim Index As Integer
         Dim FunitOutp As Integer
         Dim StrBuffer As String
@@ -1693,13 +1686,11 @@ Partial Public Class MulEIntp
                         For IndexBuf = Len(Name) To 1 Step -1
                             StrBuffer = Mid(Name, IndexBuf, 1)
                             If StrBuffer = IO.Path.DirectorySeparatorChar Then                        'File Name Only
-                                IndexBufBack = Len(Name)
                                 SaveName = Name & "_" & Trim(Identifier) & ".mt"  'Save File name
                                 Exit For
                             ElseIf StrBuffer = "." Then                   'Find Separator "."
                                 If Strings.Right(Trim(Name), 3) = ".qd" Then
-                                    IndexBufBack = IndexBuf - 1
-                                    SaveName = Mid(Name, 1, IndexBufBack) & "_" & Trim(Identifier) & ".mt" 'Save File name
+                                    SaveName = Mid(Name, 1, IndexBuf - 1) & "_" & Trim(Identifier) & ".mt" 'Save File name
                                     Exit For
                                 Else
                                     SaveName = Mid(Name, 1, IndexBuf - 1) &
